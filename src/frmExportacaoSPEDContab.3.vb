@@ -1,4 +1,3 @@
-Imports ADODB.CursorLocationEnum
 Imports System.IO
 Imports System.Text
 Imports Modulos

@@ -172,7 +172,7 @@ Partial Public Class frmExportacaoSPEDContab
             dataPrimeiroDiaDoMes = DateSerial(Year(dataInicio), Month(dataInicio) + 1, 1)
             ' Day zero of the next month gives the last day of the current month. For example,
             ' February in a leap year ends on the 29th.
-            dataUltimoDiaDoMes = DateSerial(Year(dataPrimeiroDiaDoMes), Month(dataPrimeiroDiaDoMes), Day(dataPrimeiroDiaDoMes) - 1)
+            dataUltimoDiaDoMes = DateSerial(Year(dataPrimeiroDiaDoMes), Month(dataPrimeiroDiaDoMes), DateAndTime.Day(dataPrimeiroDiaDoMes) - 1)
 
 
             lstrLayout = "|I150"

@@ -1,5 +1,4 @@
 Imports GemBox.Spreadsheet
-Imports CTB.Apoio
 
 ''' <summary>
 ''' Imports a spreadsheet into the accounting tables. The mode comes from the radio buttons, and

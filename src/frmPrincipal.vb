@@ -509,8 +509,8 @@ Public Class frmPrincipal
         End If
 
         e.Graphics.DrawImage(My.Resources.logo_ctb, _
-                             (ClientSize.Width / 2) - (My.Resources.logo_ctb.Width / 2), _
-                             (ClientSize.Height / 2) - (My.Resources.logo_ctb.Height / 2), _
+                             (ClientSize.Width \ 2) - (My.Resources.logo_ctb.Width \ 2), _
+                             (ClientSize.Height \ 2) - (My.Resources.logo_ctb.Height \ 2), _
                              My.Resources.logo_ctb.Width, _
                              My.Resources.logo_ctb.Height)
     End Sub

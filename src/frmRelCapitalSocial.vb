@@ -10,7 +10,7 @@ Public Class frmRelCapitalSocial
     Private Sub frmRelCapitalSocial_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' intAnoMesAberto is read as yyyyMM, e.g. 202403 gives "03/2024". The date is then built
         ' as "01/03/2024", which relies on a day-first culture for CDate.
-        Dim vAnoMes As String = Right(CStr(modLocal.intAnoMesAberto), 2) & "/" & Left(CStr(modLocal.intAnoMesAberto), 4)
+        Dim vAnoMes As String = Strings.Right(CStr(modLocal.intAnoMesAberto), 2) & "/" & Strings.Left(CStr(modLocal.intAnoMesAberto), 4)
         Dim vDataMes As Date = CDate("01/" & vAnoMes)
         dtpInicial.Value = vDataMes
         ' Last day of the open month, e.g. 01/03/2024 + 1 month - 1 day = 31/03/2024.

@@ -1,0 +1,3 @@
+Public Module modLocal
+    Public strNomeSistema As String
+End Module

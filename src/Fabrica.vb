@@ -1,0 +1,3 @@
+'Módulo importado por frmExportacaoSPEDContab.2.vb.
+Module Fabrica
+End Module

@@ -1,0 +1,3 @@
+'Módulo importado por frmExportacaoSPEDContab.vb.
+Module Module1
+End Module

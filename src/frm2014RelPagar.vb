@@ -1,0 +1,3 @@
+Public Class frm2014RelPagar
+    Inherits Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmAtualizarPreDefinicoes
+    Inherits Form
+End Class

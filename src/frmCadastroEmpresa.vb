@@ -1,0 +1,3 @@
+Public Class frmCadastroEmpresa
+    Inherits Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmCadastroPlanoContas
+    Inherits Form
+End Class

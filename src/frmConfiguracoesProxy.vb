@@ -1,0 +1,3 @@
+Public Class frmConfiguracoesProxy
+    Inherits Form
+End Class

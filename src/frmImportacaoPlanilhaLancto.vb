@@ -1,0 +1,3 @@
+Public Class frmImportacaoPlanilhaLancto
+    Inherits Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmLanctoExclusao
+    Inherits Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmLogin
+    Inherits Form
+End Class

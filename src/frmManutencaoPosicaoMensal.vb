@@ -1,0 +1,3 @@
+Public Class frmManutencaoPosicaoMensal
+    Inherits Form
+End Class

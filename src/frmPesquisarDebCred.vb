@@ -1,0 +1,3 @@
+Public Class frmPesquisarDebCred
+    Inherits Form
+End Class

@@ -1,0 +1,3 @@
+Public Class frmRelRazao
+    Inherits Form
+End Class
