@@ -35,14 +35,24 @@ case "${1:-}" in
         bash db/mariadb.sh start
         trap 'bash "$ROOT/db/mariadb.sh" stop' EXIT
         RUNNER=$(ls -d ~/.nuget/packages/xunit.runner.console/*/tools/net472 | tail -1)
+        rm -f /tmp/ctbnet-tests.xml
         set +e
-        xvfb-run -a -s "-screen 0 1280x1024x24" mono "$RUNNER/xunit.console.exe" tests/bin/Debug/net48/CTBNET.Tests.dll -parallel none -noshadow -xml /tmp/ctbnet-tests.xml
+        # um diálogo que nenhum teste responde prenderia o teste: o timeout encerra a rodada
+        timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$RUNNER/xunit.console.exe" tests/bin/Debug/net48/CTBNET.Tests.dll -parallel none -noshadow -xml /tmp/ctbnet-tests.xml
         rc=$?
         set -e
+        bash db/mariadb.sh stop >/dev/null; trap - EXIT   # a última linha é a contagem
+        echo
         python3 - <<'PY'
+import os, sys
 import xml.etree.ElementTree as E
-a = E.parse('/tmp/ctbnet-tests.xml').getroot().find('assembly')
-print(f"{a.get('passed')} passed, {a.get('failed')} failed, {a.get('skipped')} skipped")
+if not os.path.exists('/tmp/ctbnet-tests.xml'):
+    print("o executor de testes não terminou (sem /tmp/ctbnet-tests.xml)", file=sys.stderr)
+    print("0 passed, 0 failed")
+else:
+    a = E.parse('/tmp/ctbnet-tests.xml').getroot().find('assembly')
+    falhas = int(a.get('failed')) + int(a.get('errors', '0'))
+    print(f"{a.get('passed')} passed, {falhas} failed")
 PY
         exit $rc ;;
     start)
@@ -50,6 +60,8 @@ PY
         [ -f src/bin/Debug/net48/CTBNET.exe ] || compilar src/CTBNET.vbproj
         bash db/mariadb.sh start
         trap 'bash "$ROOT/db/mariadb.sh" stop' EXIT
+        # o perfil de conexão ativo, como frmMySqlConfig o grava, apontado para o MariaDB privado
+        csharp -e 'var k = @"HKEY_CURRENT_USER\Software\Fabrikam Labs\CTB.NET"; Microsoft.Win32.Registry.SetValue(k, "MySqlHostName", "127.0.0.1"); Microsoft.Win32.Registry.SetValue(k, "MySqlUserName", "root"); Microsoft.Win32.Registry.SetValue(k, "MySqlPassWord", ""); Microsoft.Win32.Registry.SetValue(k, "MySqlPort", "'"$CTB_DB_PORT"'");'
         if [ -z "${DISPLAY:-}" ]; then
             xvfb-run -a -s "-screen 0 1280x1024x24" mono src/bin/Debug/net48/CTBNET.exe
         else

@@ -97,9 +97,9 @@ Public Module classMySQL
         Return mConexao
     End Function
 
-    ' SQL novo da biblioteca, com os valores como parâmetros (? na ordem de valores).
+    ' SQL novo (da biblioteca e do programa), com os valores como parâmetros (? na ordem de valores).
     ' Retorna o Recordset (Nothing se falhou).
-    Friend Function ConsultarParametros(ByVal strSQL As String, ByVal blnMostrarErro As Boolean, ByVal ParamArray valores() As Object) As ADODB.Recordset
+    Public Function ConsultarParametros(ByVal strSQL As String, ByVal blnMostrarErro As Boolean, ByVal ParamArray valores() As Object) As ADODB.Recordset
         Try
             Dim rs = MontarComando(Conexao(), strSQL, valores).Execute()
             If rs.State <> ADODB.ObjectStateEnum.adStateOpen Then Return Nothing
@@ -111,7 +111,7 @@ Public Module classMySQL
     End Function
 
     ' Idem, para comandos. Retorna as linhas encontradas, ou -1 se falhou.
-    Friend Function ExecutarParametros(ByVal strSQL As String, ByVal blnMostrarErro As Boolean, ByVal ParamArray valores() As Object) As Double
+    Public Function ExecutarParametros(ByVal strSQL As String, ByVal blnMostrarErro As Boolean, ByVal ParamArray valores() As Object) As Double
         Try
             Dim objAfetados As Object = 0
             MontarComando(Conexao(), strSQL, valores).Execute(objAfetados)

@@ -125,6 +125,15 @@ Public Class frmCadastroHistorico
     Salvar()
   End Sub
 
+  Private Sub btExcluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btExcluir.Click
+    If txtCodigoPrincipal.Text.Length > 0 AndAlso MsgBox("Deseja excluir o registro atual?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Atenção") = MsgBoxResult.Yes Then
+      If ExecutarParametros("delete from historico_padrao where id=?", True, CDbl(txtCodigoPrincipal.Text)) >= 0 Then
+        LimparForm(Me)
+        MsgBox("Registro excluído com sucesso.", MsgBoxStyle.Information, "Concluído")
+      End If
+    End If
+  End Sub
+
   Private Sub DATADataDoLançamentoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DATADataDoLançamentoToolStripMenuItem.Click
     ' The leading space separates the token from existing text; an empty description therefore
     ' starts with a space.

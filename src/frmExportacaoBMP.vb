@@ -119,7 +119,7 @@ Public Class frmExportacaoBMP
                 If rs.Fields("bmp_fixo").Value = 0 Then 'Segmento 1.6.? + motivo
                     sSQL = "update `" & strBD_PlanoContas & "`.plano_contas set "
                     sSQL &= "bmp_fixo=1"
-                    sSQL &= " where id=" & rs.Fields("id").Value
+                    sSQL &= " where id=" & rs.Fields("id_conta").Value
                     Executar(sSQL, True, True, 0)
                 End If
             End If

@@ -312,7 +312,7 @@ Partial Public Class frmExportacaoSPEDContab
         strSQL = strSQL & " WHERE H.ID_HEADER = D.ID_HEADER"
         strSQL = strSQL & " AND A.conta = D.nr_conta"
         strSQL = strSQL & " AND H.DATA_LCTO BETWEEN '" & Format(dtpDataInicial.Value, "yyyy-MM-dd") & "' AND '" & Format(dtpDataFinal.Value, "yyyy-MM-dd") & "'"
-        strSQL = strSQL & " AND INSTR(D.desc_hp, 'ENCERRAMENTO DO EXERCÍCIO') = 0  and c.id_origem<>0"
+        strSQL = strSQL & " AND INSTR(D.desc_hp, 'ENCERRAMENTO DO EXERCÍCIO') = 0"
         ' A header that touches apuracao accounts of different types yields one row, and so one
         ' I200 set, per type.
         strSQL = strSQL & " GROUP BY H.ID_HEADER, A.tipo "

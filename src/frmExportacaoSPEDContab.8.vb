@@ -442,7 +442,7 @@ Partial Public Class frmExportacaoSPEDContab
             strSQL = strSQL & " WHERE H.ID_HEADER = D.ID_HEADER "
             strSQL = strSQL & " AND LEFT(D.nr_conta, 1) = 6"
             strSQL = strSQL & " AND H.DATA_LCTO BETWEEN '" & Format(dataInicialTrimestral, "yyyy-MM-dd") & "' AND '" & Format(dataFinalTrimetral, "yyyy-MM-dd") & "'"
-            strSQL = strSQL & " AND INSTR(D.desc_hp, 'ENCERRAMENTO DO EXERCÍCIO') = 0 and c.id_origem<>0"
+            strSQL = strSQL & " AND INSTR(D.desc_hp, 'ENCERRAMENTO DO EXERCÍCIO') = 0"
             Consultar(strSQL, RS)
             If RS.RecordCount > 0 Then
                 Dim campo As Object

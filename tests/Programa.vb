@@ -1,0 +1,71 @@
+Imports System.Reflection
+Imports CTB.NET
+
+''' <summary>
+''' Inicia o programa como o usuário: perfil de conexão apontado para o MariaDB dos testes, login,
+''' escolha da empresa e a janela principal aberta.
+''' </summary>
+Public Module Programa
+
+    Private Const CHAVE As String = "HKEY_CURRENT_USER\Software\Fabrikam Labs\CTB.NET"
+
+    ''' <summary>A instância padrão de um formulário do programa (My.Forms.X), a mesma que o programa usa.</summary>
+    Public Function Padrao(Of T As Form)() As T
+        Dim tMy = GetType(frmPrincipal).Assembly.GetType("CTB.NET.My.MyProject")
+        Dim forms = tMy.GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty(GetType(T).Name).GetValue(forms), T)
+    End Function
+
+    ''' <summary>Grava no registro o perfil ativo que frmMySqlConfig grava, apontado para o banco dos testes.</summary>
+    Public Sub ApontarPerfil()
+        My.Computer.Registry.SetValue(CHAVE, "MySqlHostName", "127.0.0.1")
+        My.Computer.Registry.SetValue(CHAVE, "MySqlUserName", "root")
+        My.Computer.Registry.SetValue(CHAVE, "MySqlPassWord", Modulos.classPrincipal.Crypt(""))
+        My.Computer.Registry.SetValue(CHAVE, "MySqlPort", If(Environment.GetEnvironmentVariable("CTB_DB_PORT"), "3307"))
+    End Sub
+
+    ''' <summary>Entra no sistema pelo frmLogin e escolhe a empresa; devolve a janela principal.</summary>
+    Public Function Entrar(Optional ByVal login As String = "demo", Optional ByVal senha As String = "demo", Optional ByVal empresa As String = "DEMO") As frmPrincipal
+        Dialogos.Iniciar()
+        Dialogos.Limpar()
+        Sair()
+        Modulos.classMySQL.Desconectar()
+        ApontarPerfil()
+        Dialogos.AoAbrir(Of frmSelecionarRegional)(
+            Sub(f)
+                For Each item As ListViewItem In f.lvEmpresas.Items
+                    item.Selected = (item.Text = empresa)
+                Next
+                f.btSelecionar.Enabled = True
+                f.btSelecionar.PerformClick()
+            End Sub)
+        Dim frmL = Padrao(Of frmLogin)()
+        frmL.Show()
+        frmL.txtLogin.Text = login
+        frmL.txtSenha.Text = senha
+        frmL.btEntrar.PerformClick()
+        Dialogos.Esperar(300)
+        ' Com uma só empresa a escolha é automática e a ação acima fica sem uso.
+        Dialogos.Limpar()
+        Return Principal()
+    End Function
+
+    ''' <summary>A janela principal aberta (Nothing se não há).</summary>
+    Public Function Principal() As frmPrincipal
+        Return Application.OpenForms.OfType(Of frmPrincipal)().FirstOrDefault()
+    End Function
+
+    ''' <summary>O formulário de tipo T aberto (Nothing se não há).</summary>
+    Public Function Aberto(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().LastOrDefault()
+    End Function
+
+    ''' <summary>Fecha todas as janelas abertas do programa.</summary>
+    Public Sub Sair()
+        For Each f In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
+            f.Close()
+        Next
+        Dialogos.Esperar(50)
+    End Sub
+
+End Module
