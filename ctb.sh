@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
 # CTB.NET: instala o que falta, compila, testa e inicia o programa.
-#   bash ctb.sh test    instala dependências, compila tudo e roda os testes
+#   bash ctb.sh test [opções do xunit, p.ex. -class CTBNET.Tests.X]
+#                       instala dependências, compila tudo e roda os testes
 #   bash ctb.sh start   compila se preciso e inicia o programa (MariaDB privado + Xvfb se não houver DISPLAY)
 set -euo pipefail
 cd "$(dirname "$0")"
@@ -34,11 +35,16 @@ case "${1:-}" in
         compilar tests/CTBNET.Tests.vbproj
         bash db/mariadb.sh start
         trap 'bash "$ROOT/db/mariadb.sh" stop' EXIT
+        # o executor fica ao lado do programa: My.Application.Info.DirectoryPath é a pasta dele
         RUNNER=$(ls -d ~/.nuget/packages/xunit.runner.console/*/tools/net472 | tail -1)
-        rm -f /tmp/ctbnet-tests.xml
+        BIN=tests/bin/Debug/net48
+        cp -n "$RUNNER"/xunit.console.exe "$RUNNER"/xunit.console.exe.config "$RUNNER"/xunit.runner.*.dll $BIN/
+        rm -f /tmp/ctbnet-tests-$CTB_DB_PORT.xml
+        # o diálogo de arquivos do Mono precisa de uma pasta inicial que exista
+        mkdir -p ~/Desktop
         set +e
         # um diálogo que nenhum teste responde prenderia o teste: o timeout encerra a rodada
-        timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$RUNNER/xunit.console.exe" tests/bin/Debug/net48/CTBNET.Tests.dll -parallel none -noshadow -xml /tmp/ctbnet-tests.xml
+        timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" mono $BIN/xunit.console.exe $BIN/CTBNET.Tests.dll -parallel none -noshadow -xml /tmp/ctbnet-tests-$CTB_DB_PORT.xml "${@:2}"
         rc=$?
         set -e
         bash db/mariadb.sh stop >/dev/null; trap - EXIT   # a última linha é a contagem
@@ -46,17 +52,20 @@ case "${1:-}" in
         python3 - <<'PY'
 import os, sys
 import xml.etree.ElementTree as E
-if not os.path.exists('/tmp/ctbnet-tests.xml'):
-    print("o executor de testes não terminou (sem /tmp/ctbnet-tests.xml)", file=sys.stderr)
+X = '/tmp/ctbnet-tests-%s.xml' % os.environ['CTB_DB_PORT']
+if not os.path.exists(X):
+    print("o executor de testes não terminou (sem o XML)", file=sys.stderr)
     print("0 passed, 0 failed")
 else:
-    a = E.parse('/tmp/ctbnet-tests.xml').getroot().find('assembly')
+    a = E.parse(X).getroot().find('assembly')
     falhas = int(a.get('failed')) + int(a.get('errors', '0'))
     print(f"{a.get('passed')} passed, {falhas} failed")
 PY
         exit $rc ;;
     start)
         instalar
+        # servidor de atualizações, web services e download da assistência remota: os substitutos locais
+        export CTBNET_SERVIDOR="${CTBNET_SERVIDOR:-file://$ROOT/stubs/servidor/}"
         [ -f src/bin/Debug/net48/CTBNET.exe ] || compilar src/CTBNET.vbproj
         bash db/mariadb.sh start
         trap 'bash "$ROOT/db/mariadb.sh" stop' EXIT

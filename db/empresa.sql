@@ -49,7 +49,7 @@ CREATE TABLE IF NOT EXISTS `diario` (
   `id_antigo`         INT,
   `data`              DATE,
   `tipo`              CHAR(1),             -- R regulatório, S societário, F fiscal, 2 fiscal 2
-  `partida`           CHAR(1),             -- S simples, D dupla
+  `partida`           CHAR(1) DEFAULT 'S', -- S simples, D dupla (frmLanctoSimples.Salvar não o grava)
   `anomes`            INT,                 -- yyyyMM
   `id_ficha`          INT,
   `id_lote`           INT,

@@ -75,7 +75,7 @@ Public Class frmBalancete
                     strSQL &= "descricao_conta=(select descricao from " & strBD_PlanoContas & ".plano_contas where id=" & rec.Fields("id_conta").Value & "),"
                     strSQL &= "grau=7,"
                     strSQL &= "tipo_conta=(select tipo from " & strBD_PlanoContas & ".plano_contas where id=" & rec.Fields("id_conta").Value & "),"
-                    strSQL &= "saldo_anterior=COALESCE((select saldo_atual from saldo where anomes=" & AnoMesAnterior & " and tipo='" & pTipo & "' and id_conta=" & rec.Fields("id_conta").Value & ")),"
+                    strSQL &= "saldo_anterior=COALESCE((select saldo_atual from saldo where anomes=" & AnoMesAnterior & " and tipo='" & pTipo & "' and id_conta=" & rec.Fields("id_conta").Value & "),0),"
                     strSQL &= "debito=" & classPrincipal.SetDoubleMySql(debito) & ","
                     strSQL &= "credito=" & classPrincipal.SetDoubleMySql(credito) & ","
                     ' In a MySQL INSERT ... SET, a later column can use a value assigned earlier

@@ -1,3 +1,12 @@
+''' <summary>
+''' Cadastros > Plano de Contas: o mesmo cadastro de conta de frmCadastroPlanoContasDet, aberto pelo
+''' menu, sem conta carregada.
+''' </summary>
 Public Class frmCadastroPlanoContas
-    Inherits Form
+    Inherits frmCadastroPlanoContasDet
+
+    Public Sub New()
+        MyBase.New(Nothing)
+    End Sub
+
 End Class

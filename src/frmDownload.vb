@@ -1,6 +1,7 @@
+''' <summary>
+''' Andamento de um download (assistência remota): frmPrincipal passa ProgressBar1, Label1 (o
+''' arquivo) e Label2 (os bytes) a AutoUpdate.DownloadFile e fecha o formulário no fim.
+''' </summary>
 Public Class frmDownload
-    Inherits Form
-    Friend WithEvents ProgressBar1 As New ProgressBar
-    Friend WithEvents Label1 As New Label
-    Friend WithEvents Label2 As New Label
+
 End Class

@@ -46,7 +46,7 @@ Public Class frmExportacaoBMP
         Dim sSQL As String = ""
         ' Only grade 7 rows are summed, and both totals are rounded to two decimals before
         ' comparing, so tiny floating-point differences do not block the export.
-        sSQL = "select sum(debito) deb, sum(credito) cred from saldo_bmp where anomes=" & anoMes & " and tipo='R' and grau=7"
+        sSQL = "select sum(debito) deb, sum(credito) cred from saldo_bmp where anomes=" & anoMes & " and tipo='R' and grau=7 group by tipo"
         If Consultar(sSQL, rs, True) Then
             If rs.RecordCount > 0 Then
                 If Math.Round(rs.Fields("deb").Value, 2) <> Math.Round(rs.Fields("cred").Value, 2) Then

@@ -148,7 +148,7 @@ Partial Public Class frmExportacaoSPEDContab
 
     ''' <summary>
     ''' Starts the folder dialog at the last folder saved in the registry, then stores the new
-    ''' choice there. Returns False only when the chosen path is empty.
+    ''' choice there. Returns False when the dialog is cancelled or the path is empty.
     ''' </summary>
     Private Function InformaCaminhoArquivo() As Boolean
         InformaCaminhoArquivo = True
@@ -167,7 +167,7 @@ Partial Public Class frmExportacaoSPEDContab
         ' set to False.
         nomeArquivo = pTipoArquivo & "_" & Format(classPrincipal.GetDataHoraMySQL(), "yyyyMMdd") & ".txt"
 
-        sfd.ShowDialog()
+        If sfd.ShowDialog() <> DialogResult.OK Then Return False
         caminhoArquivo = sfd.SelectedPath
 
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELDAVIK", "CaminhoArquivo", caminhoArquivo)

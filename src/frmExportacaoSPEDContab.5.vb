@@ -52,7 +52,7 @@ Partial Public Class frmExportacaoSPEDContab
 
                 ' This replaces the monthly query entirely and sums the quarter into a single row.
                 If pTipoArquivo = "FCONT" And cmbApuracao.SelectedIndex = 1 Then
-                    strSQL = "SELECT QUARTER(periodo) trimestre,SUM(`SALDOANTERIOR`) saldoanterior,SUM(`DEBITO`) debito, SUM(`CREDITO`) credito, SUM(`SALDOATUAL`) saldoatual FROM "
+                    strSQL = "SELECT QUARTER(periodo) trimestre,SUM(`SALDOANTERIOR`) saldo_anterior,SUM(`DEBITO`) debito, SUM(`CREDITO`) credito, SUM(`SALDOATUAL`) saldoatual FROM "
                     strSQL = strSQL & "`" & integracaoContabil & "`.ctb_saldos_societario"
                     strSQL = strSQL & " WHERE periodo BETWEEN '" & Format(dtpDataInicial.Value, "yyyy-MM-dd") & "' AND '" & Format(dtpDataFinal.Value, "yyyy-MM-dd") & "'"
                     strSQL = strSQL & " AND conta = '" & Strings.Replace(Strings.Replace(conta, "\", "\\"), "'", "''") & "'"
@@ -67,7 +67,7 @@ Partial Public Class frmExportacaoSPEDContab
                 If rstSaldos.RecordCount > 0 Then
 
                     ''Buscando o primeiro saldo anterior do mês
-                    saldoAnterior = ValidarCampo(rstSaldos("saldoanterior"), "")
+                    saldoAnterior = ValidarCampo(rstSaldos("saldo_anterior"), "")
 
                     Do While Not rstSaldos.EOF
                         debito = debito + ValidarCampo(rstSaldos("debito"), "")
@@ -92,7 +92,7 @@ Partial Public Class frmExportacaoSPEDContab
                     Consultar(strSQL, rstSaldos, True)
                     If rstSaldos.RecordCount > 0 Then
                         ''Buscando o ultimo saldo atual
-                        saldoAtual = ValidarCampo(rstSaldos("saldoatual"), "")
+                        saldoAtual = ValidarCampo(rstSaldos("saldo_atual"), "")
                     End If
                     rstSaldos.Close()
 

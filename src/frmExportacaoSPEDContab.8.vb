@@ -426,11 +426,11 @@ Partial Public Class frmExportacaoSPEDContab
 
         For i As Integer = 0 To qtdPeriodos
 
-            ' Each pass covers three months starting 3*i months after the initial date. Starting
-            ' on the 1st of month 1, pass 0 ends on the last day of month 3 and pass 1 runs from
-            ' the 1st of month 4 to the last day of month 6.
+            ' Each pass covers three months (the annual pass twelve) starting 3*i months after the
+            ' initial date. Starting on the 1st of month 1, pass 0 ends on the last day of month 3
+            ' and pass 1 runs from the 1st of month 4 to the last day of month 6.
             dataInicialTrimestral = CDate(dtpDataInicial.Text).AddMonths(3 * i)
-            dataFinalTrimetral = dataInicialTrimestral.AddMonths(2)
+            dataFinalTrimetral = dataInicialTrimestral.AddMonths(IIf(qtdPeriodos = 0, 11, 2))
             dataFinalTrimetral = dataFinalTrimetral.AddMonths(1).AddDays(-1)
 
             ' VALOR_TOTAL is debits minus credits on accounts starting with 6. The D and C totals
@@ -447,11 +447,11 @@ Partial Public Class frmExportacaoSPEDContab
             If RS.RecordCount > 0 Then
                 Dim campo As Object
                 campo = RS.Fields("VALOR_TOTAL")
-                SaldoAtual = ValidarCampo(campo, "")
+                SaldoAtual = ValidarCampo(campo, 0)
                 campo = RS.Fields("VALOR_D")
-                Debito = ValidarCampo(campo, "")
+                Debito = ValidarCampo(campo, 0)
                 campo = RS.Fields("VALOR_C")
-                Credito = ValidarCampo(campo, "")
+                Credito = ValidarCampo(campo, 0)
                 ' The balance is written unsigned. Its side comes from comparing debit and credit
                 ' totals below, where a tie gives C.
                 If SaldoAtual < 0 Then

@@ -274,7 +274,7 @@ Partial Class frmImportacaoContabAntigo
         '
         'ofd
         '
-        Me.ofd.FileName = "OpenFileDialog1"
+        Me.ofd.FileName = ""
         '
         'ToolStrip1
         '

@@ -545,7 +545,7 @@ Public Class frmImportacaoContabAntigo
                                             strSQL &= "tipo='" & rs3.Fields("TIPO").Value.ToString & "',"
                                             strSQL &= "ativo=" & IIf(rs3.Fields("STATUS").Value = "ATIVA", 1, 0) & ","
                                             strSQL &= "regulatoria=" & IIf(rs3.Fields("regulatoria").Value = "S", 1, 0) & ","
-                                            strSQL &= "societaria=" & IIf(rs3.Fields("societaria").Value = "ATIVA", 1, 0) & ","
+                                            strSQL &= "societaria=" & IIf(rs3.Fields("societaria").Value = "S", 1, 0) & ","
                                             strSQL &= "id_empresa=" & modLocal.intIdEmpresa
 
                                             classMySQL.Executar(strSQL)
@@ -576,7 +576,7 @@ Public Class frmImportacaoContabAntigo
                                     classPrincipal.GetConfig("integracao.bd.ContabNSS") & ".ctb_plano_contas", _
                                     "CONTA='" & rs2.Fields("nr_conta").Value.ToString & "'")
 
-                                    strMSGLOG = "Não encontrado DE-PARA da conta: " & rs2.Fields("nr_conta").Value.ToString & " : " & strNumeroConta & vbNewLine
+                                    strMSGLOG &= "Não encontrado DE-PARA da conta: " & rs2.Fields("nr_conta").Value.ToString & " : " & strNumeroConta & vbNewLine
 
                                     dblIdDiarioDet = classPrincipal.GetLastInsertID("diario_det")
 
@@ -907,7 +907,7 @@ Public Class frmImportacaoContabAntigo
         Dim strSQL As String = ""
         Dim rs As New ADODB.Recordset
 
-        id_conta = classPrincipal.GetValorCampoTabela("id_plano_contas", "`" & modLocal.strBD_PlanoContas & "`.plano_contas_antigo", "id=" & id_conta_antiga, "")
+        id_conta = classPrincipal.GetValorCampoTabela("id_plano_contas", "`" & modLocal.strBD_PlanoContas & "`.plano_contas_antigo", "id=" & id_conta_antiga, 0)
 
         strSQL = "select id, conta,descricao from `" & modLocal.strBD_PlanoContas & "`.plano_contas where id=" & id_conta
         descricao_conta = ""

@@ -286,28 +286,28 @@ Partial Class frmImportacaoPlanilhaLancto
         'ColumnHeader1
         '
         Me.ColumnHeader1.Text = "Linha"
-        Me.ColumnHeader1.Width = 45
+        Me.ColumnHeader1.Width = 55
         '
         'ColumnHeader2
         '
         Me.ColumnHeader2.Text = "Nº"
-        Me.ColumnHeader2.Width = 50
+        Me.ColumnHeader2.Width = 40
         '
         'ColumnHeader3
         '
         Me.ColumnHeader3.Text = "Data"
         Me.ColumnHeader3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
-        Me.ColumnHeader3.Width = 80
+        Me.ColumnHeader3.Width = 75
         '
         'ColumnHeader4
         '
         Me.ColumnHeader4.Text = "Conta"
-        Me.ColumnHeader4.Width = 140
+        Me.ColumnHeader4.Width = 145
         '
         'ColumnHeader5
         '
         Me.ColumnHeader5.Text = "Descrição"
-        Me.ColumnHeader5.Width = 150
+        Me.ColumnHeader5.Width = 140
         '
         'ColumnHeader6
         '
@@ -318,12 +318,12 @@ Partial Class frmImportacaoPlanilhaLancto
         '
         Me.ColumnHeader7.Text = "Valor"
         Me.ColumnHeader7.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
-        Me.ColumnHeader7.Width = 90
+        Me.ColumnHeader7.Width = 85
         '
         'ColumnHeader8
         '
         Me.ColumnHeader8.Text = "Histórico"
-        Me.ColumnHeader8.Width = 200
+        Me.ColumnHeader8.Width = 160
         '
         'TabPage2
         '

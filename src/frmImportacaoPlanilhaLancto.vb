@@ -81,7 +81,6 @@ Public Class frmImportacaoPlanilhaLancto
 
         Dim ws As ExcelWorksheet = planilha.Worksheets(0)
         Dim dicLancto As New Dictionary(Of Long, Double)
-        Dim strFiltroEmpresa As String = IIf(Not blnPlanoUnico, " and id_empresa=" & intIdEmpresa, "")
 
         Me.pgb.Minimum = 0
         Me.pgb.Value = 0
@@ -105,7 +104,7 @@ Public Class frmImportacaoPlanilhaLancto
                 lngTotalErro += 1
                 Continue For
             End If
-            If Not IsNumeric(strNumero) OrElse Val(strNumero) <= 0 OrElse Val(strNumero) <> Int(Val(strNumero)) Then
+            If Not IsNumeric(strNumero) OrElse CDbl(strNumero) <= 0 OrElse CDbl(strNumero) <> Int(CDbl(strNumero)) Then
                 Me.lbResumo.Items.Add(strLinha & "Nº do lançamento inválido: " & strNumero)
                 lngTotalErro += 1
                 Continue For
@@ -122,7 +121,7 @@ Public Class frmImportacaoPlanilhaLancto
             End If
 
             Dim dtData As Date = CDate(objData).Date
-            Dim lngNumero As Long = CLng(Val(strNumero))
+            Dim lngNumero As Long = CLng(strNumero)
             Dim dblValor As Double = Math.Round(CDbl(objValor), 2)
 
             ' Um registro em tmp_diario por Nº; a data é a da primeira linha do lançamento.
@@ -137,9 +136,11 @@ Public Class frmImportacaoPlanilhaLancto
                 dicLancto.Add(lngNumero, dblIDDiario)
             End If
 
-            ' A conta é a do plano atual, como em Lançamento partida Simples.
+            ' A conta é a do plano atual, como em Lançamento partida Simples (sem plano único, só
+            ' as da empresa).
             Dim dblIDConta As Double = 0, strDescricaoConta As String = ""
-            Dim rs As ADODB.Recordset = classMySQL.ConsultarParametros("select id, descricao from `" & strBD_PlanoContas & "`.plano_contas where conta=? and ativo=1 and grau=7" & strFiltroEmpresa, True, strConta)
+            Dim rs As ADODB.Recordset = classMySQL.ConsultarParametros("select id, descricao from `" & strBD_PlanoContas & "`.plano_contas where conta=? and ativo=1 and grau=7 and (?=1 or id_empresa=?)", True, _
+                                                                       strConta, IIf(blnPlanoUnico, 1, 0), intIdEmpresa)
             If rs IsNot Nothing AndAlso Not rs.EOF Then
                 dblIDConta = CDbl(rs.Fields("id").Value)
                 strDescricaoConta = Trim(CStr(classPrincipal.ValidarCampo(rs.Fields("descricao"), "")))
@@ -210,20 +211,23 @@ Public Class frmImportacaoPlanilhaLancto
         Me.pgb.Maximum = Math.Max(rsDiario.RecordCount, 1)
 
         classMySQL.Executar("START TRANSACTION", True, True)
-        Do While Not rsDiario.EOF And Not blnErro
+        Do While Not rsDiario.EOF
             If classMySQL.ExecutarParametros("insert into diario (data, tipo, partida, anomes, id_origem, descricao_origem, string_origem, id_usuario, nome_usuario, data_hora_usuario) " & _
                                              "values (?, ?, ?, ?, 0, 'Lançamento Manual', 'OUTROS', ?, ?, ?)", True, _
                                              CDate(rsDiario.Fields("data").Value), CStr(rsDiario.Fields("tipo").Value), CStr(rsDiario.Fields("partida").Value), _
                                              CInt(rsDiario.Fields("anomes").Value), CInt(classPrincipal.usuario.id), CStr(classPrincipal.usuario.nome), dtAgora) < 0 Then
                 blnErro = True
-            ElseIf classMySQL.ExecutarParametros("insert into diario_det (id_diario, id_conta, descricao_conta, conta_formatada, valor, id_historico_padrao, descricao_historico_padrao, deb_cred) " & _
-                                                 "select ?, t.id_conta, t.descricao_conta, pc.conta, t.valor, 0, t.descricao_historico_padrao, t.deb_cred " & _
-                                                 "from tmp_diario_det t, `" & strBD_PlanoContas & "`.plano_contas pc where pc.id=t.id_conta and t.id_diario=? order by t.id", True, _
-                                                 UltimoId(), CDbl(rsDiario.Fields("id").Value)) <= 0 Then
-                blnErro = True
-            Else
-                lngImportados += 1
+                Exit Do
             End If
+            Dim dblIDDiario As Double = UltimoId()
+            If classMySQL.ExecutarParametros("insert into diario_det (id_diario, id_conta, descricao_conta, conta_formatada, valor, id_historico_padrao, descricao_historico_padrao, deb_cred) " & _
+                                             "select ?, t.id_conta, t.descricao_conta, pc.conta, t.valor, 0, t.descricao_historico_padrao, t.deb_cred " & _
+                                             "from tmp_diario_det t, `" & strBD_PlanoContas & "`.plano_contas pc where pc.id=t.id_conta and t.id_diario=? order by t.id", True, _
+                                             dblIDDiario, CDbl(rsDiario.Fields("id").Value)) <= 0 Then
+                blnErro = True
+                Exit Do
+            End If
+            lngImportados += 1
             Me.pgb.Value = Math.Min(Me.pgb.Value + 1, Me.pgb.Maximum)
             rsDiario.MoveNext()
         Loop

@@ -354,11 +354,11 @@ Public Class frmImportacaoPlanoConta
             pelan.LoadXls(Me.txtNomeArquivo.Text)
         End If
 
-        ' Minimum and Value both start at 1, and each data row adds 1. With 10 rows, rows 2 to 10
-        ' take the bar from 1 to 10, which equals Maximum.
+        ' Value starts at 1, and each data row adds 1. With 10 rows, rows 2 to 10 take the bar
+        ' from 1 to 10, which equals Maximum. Minimum stays 0, so the next import can set Value 0.
         Me.pgb.Value = 1
         Me.pgb.Maximum = pelan.Worksheets(0).Rows.Count
-        Me.pgb.Minimum = Me.pgb.Value
+        Me.pgb.Minimum = 0
 
         'Gravando o Plano de contas pelos dados das colunas
         For intLinha As Integer = 2 To pelan.Worksheets(0).Rows.Count

@@ -238,7 +238,7 @@ Public Class frmImportacaoTxtLancto
                         strSQL += "partida='" & SqlTexto(objRecordTMPDiario.Fields("partida").Value) & "',"
                         strSQL += "anomes=" & objRecordTMPDiario.Fields("anomes").Value & ","
                         strSQL += "descricao_lote='" & SqlTexto(objRecordTMPDiario.Fields("descricao_lote").Value) & "',"
-                        strSQL += "id_origem=0,"
+                        strSQL += "id_origem=997,"
                         strSQL += "descricao_origem='Lançamento Manual',"
                         strSQL += "string_origem='OUTROS',"
                         strSQL += "id_usuario=" & Modulos.classPrincipal.usuario.id & ","

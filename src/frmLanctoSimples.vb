@@ -181,9 +181,9 @@ Public Class frmLanctoSimples
                     Me.rbFiscal2.Checked = True
                 End If
 
-                Me.txtCodigoLote.Text = Format(Rs.Fields("id_lote").Value, "00000")
-                Me.txtCodigoStringLote.Text = CStr(Rs.Fields("id_string_lote").Value).ToString
-                Me.txtDescricaoLote.Text = CStr(Rs.Fields("descricao_lote").Value).ToString
+                Me.txtCodigoLote.Text = Format(ValidarCampo(Rs.Fields("id_lote")), "00000")
+                Me.txtCodigoStringLote.Text = Rs.Fields("id_string_lote").Value.ToString
+                Me.txtDescricaoLote.Text = Rs.Fields("descricao_lote").Value.ToString
 
                 '-----------------------------------------------------------------------------------
                 '--------- Detalhes
@@ -196,7 +196,7 @@ Public Class frmLanctoSimples
                             lstItems.SubItems.Add(CStr(RsDet.Fields("conta_formatada").Value).ToString)
                             lstItems.SubItems.Add(Format(RsDet.Fields("valor").Value, "Standard"))
                             lstItems.SubItems.Add(RsDet.Fields("deb_cred").Value)
-                            lstItems.SubItems.Add(Format(RsDet.Fields("id_historico_padrao").Value, "00000"))
+                            lstItems.SubItems.Add(Format(ValidarCampo(RsDet.Fields("id_historico_padrao")), "00000"))
                             lstItems.SubItems.Add(CStr(RsDet.Fields("descricao_historico_padrao").Value).ToString)
                             lstItems.SubItems.Add(CStr(RsDet.Fields("id_conta").Value).ToString)
                             lstItems.SubItems.Add(CStr(RsDet.Fields("descricao_conta").Value).ToString)

@@ -295,6 +295,15 @@ Public Class frmLocalizarLancto
                     rs.MoveNext()
                 Loop
 
+                ' No change of id follows the last entry, so it is checked here.
+                If dblSomaValores > 0.01 Or dblSomaValores < -0.01 Then
+                    lbAviso.Items.Add("Lancto: " & dblIDAtual & " com diferença (R$ " & Format(dblSomaValores, "Standard") & ") entre débito e crédito.")
+                    dblAviso += 1
+                    For Each list As ListViewItem In lvResultado.Items
+                        If list.SubItems(0).Text = Format(dblIDAtual, "0000000000") Then list.BackColor = Color.Red
+                    Next
+                End If
+
                 lblNumeroRegistro.Text = "Registros (" & rs.RecordCount & ")"
                 lblAviso.Text = "Avisos (" & dblAviso & ")"
             End If

@@ -21,7 +21,7 @@ Public Class frmMySqlRestore
                 Me.txtArquivoSql.Text = strSql
             End If
             Restaurar()
-            MsgBox("Back-Up restaurado com sucesso!", _
+            If File.Exists(My.Application.Info.DirectoryPath & "\mysql.exe") Then MsgBox("Back-Up restaurado com sucesso!", _
                    MsgBoxStyle.Information)
         End If
     End Sub

@@ -263,6 +263,7 @@ Public Class frmPrincipal
         strSQL = strSQL & "ORDER BY `id_detalhe` "
         If Consultar(strSQL, rst, True) Then
             Do While Not rst.EOF
+                setMenuEnabled(menuPrincipal, rst("menu").Value & "", rst("permitido").Value = 1)
                 rst.MoveNext()
             Loop
         End If
@@ -727,7 +728,7 @@ Public Class frmPrincipal
 
                 Dim frmDownload As New frmDownload
                 frmDownload.Show(Me)
-                DownloadFile("http://downloads.softnorte.example/update/TeamViewerQS/TeamViewerQS_pt-YOUR_APP_ID.exe", strExe, _
+                DownloadFile(EnderecoServidor("http://downloads.softnorte.example/update/") & "TeamViewerQS/TeamViewerQS_pt-YOUR_APP_ID.exe", strExe, _
                              frmDownload.ProgressBar1, frmDownload.Label1, frmDownload.Label2, False, "", "", "")
                 frmDownload.Close()
             End If

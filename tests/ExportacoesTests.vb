@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Text.RegularExpressions
 Imports System.Xml.Linq
 Imports Xunit
 Imports CTB.NET
@@ -12,6 +11,7 @@ Imports Modulos
 Public Class ExportacoesTests
     Implements IDisposable
 
+    Private Const CodigoAneel As String = "insert ignore into configuracoes (nome,tipo,valor,descricao) values ('ANEEL.codigo','String','1234','Código ANEEL da empresa (9999 = não configurado)')"
     Private ReadOnly pasta As String = Path.Combine(Path.GetTempPath(), "ctbnet-exportacoes")
     Private ReadOnly principal As frmPrincipal
 
@@ -24,19 +24,21 @@ Public Class ExportacoesTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Programa.Sair()
         ' O que os testes gravam: saldos processados, linhas próprias e configurações mudadas.
-        For Each sql In {"delete from saldo where anomes in (201611,201612,201613)",
+        For Each comando In {"delete from saldo where anomes in (201611,201612,201613)",
                          "delete from saldo_bmp where anomes in (201611,201612,201613)",
                          "update diario_det set data_bmp=null",
                          "update ctb.plano_contas set bmp_fixo=0",
                          "delete from diario_det where id_diario=9101",
                          "delete from diario where id=9101",
+                         "delete from ctb.plano_contas where conta like '1102.1.01.05.02.%'",
                          "delete from temp_conta_fcont",
                          "delete from contabnss.ctb_diario_details where id_header=9101",
                          "delete from contabnss.ctb_diario_header where id_header=9101",
                          "delete from contabnss.ctb_apuracao where conta='611.01.1.1.01.00.001'",
                          "update configuracoes set valor='DIRETOR DEMO' where nome='empresa.Diretor.nome'",
-                         "insert ignore into configuracoes (nome,tipo,valor,descricao) values ('ANEEL.codigo','String','1234','Código ANEEL da empresa (9999 = não configurado)')"}
-            classMySQL.ExecutarParametros(sql, False)
+                         "update configuracoes set tipo='Date', valor='2017-12-31' where nome='empresa.Contador.validadeCRC'",
+                         CodigoAneel}
+            classMySQL.ExecutarParametros(comando, False)
         Next
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELDAVIK", "CaminhoArquivo", "")
     End Sub
@@ -53,7 +55,6 @@ Public Class ExportacoesTests
         frm.btProcessar.PerformClick()
 
         Assert.StartsWith("CTB.NET: Fim do processamento.", Dialogos.UltimaMensagem)
-        Assert.Equal("DIRETORA TESTE", classPrincipal.GetConfig("empresa.Diretor.nome"))
         Dim linhas = LerArquivo("SPED_*.txt")
         Assert.StartsWith("|0000|LECD|01012016|31122016|EMPRESA DEMONSTRAÇÃO LTDA|11222333000181|", linhas(0))
         Assert.Contains("|I010|G|5.00|", linhas)
@@ -68,17 +69,23 @@ Public Class ExportacoesTests
         Assert.Contains("|J100|1.1.01.0|3|1|DISPONIBILIDADES|1150,00|D|0,00|D|", linhas)
         Assert.Contains("|J150|3.01.0|3|RECEITA OPERACIONAL|1500,00|R|||", linhas)
         Assert.Contains(linhas, Function(l) l.StartsWith("|J930|DIRETORA TESTE|11144477735|DIRETOR|"))
+        ' os signatários ficam gravados para a próxima vez
+        frm.Close()
+        frm = AbrirSped("SPED")
+        Assert.Equal("DIRETORA TESTE", frm.txtNomeDiretor.Text)
+        Assert.Equal(#12/31/2017#, frm.dtpValidadeCRC.Value.Date)
     End Sub
 
     <Fact>
     Public Sub Fcont2016GravaOBlocoMComOsLancamentosDoContabNss()
         ProcessarSaldosSocietarios()
         ' um lançamento do Contab NSS: a despesa está em ctb_apuracao (tipo E), o fornecedor não
-        For Each sql In {"insert into contabnss.ctb_apuracao (conta,tipo) values ('611.01.1.1.01.00.001','E')",
+        For Each comando In {"insert into contabnss.ctb_apuracao (conta,tipo) values ('611.01.1.1.01.00.001','E')",
                          "insert into contabnss.ctb_diario_header (id_header,data_lcto,forma_lcto,lcto_societario,nr_lote) values (9101,'2016-12-28','D','R','001')",
                          "insert into contabnss.ctb_diario_details (id_header,nr_conta,valor,tipo_lcto,cod_hp,desc_hp) values (9101,'611.01.1.1.01.00.001',500,'D','1','DESPESA TESTE FCONT'),(9101,'211.01.1.1.01.00.001',500,'C','1','DESPESA TESTE FCONT')"}
-            Assert.True(classMySQL.ExecutarParametros(sql, True) > 0)
+            Assert.True(classMySQL.ExecutarParametros(comando, True) > 0)
         Next
+        ' A caixa Tipo do Arquivo vem desabilitada no designer (Enabled = False): FCONT é escolhido direto.
         Dim frm = AbrirSped("FCONT")
         Dialogos.Responder(pasta)
 
@@ -89,6 +96,7 @@ Public Class ExportacoesTests
         Assert.Equal("|0000|LALU|01012016|31122016|EMPRESA DEMONSTRAÇÃO LTDA|11222333000181|SC|250000001|4205407|12345||0|", linhas(0))
         Assert.Equal({"0", "I", "J", "M", "9"}, Blocos(linhas))
         ConferirContagens(linhas, "I", "J", "M")
+        Assert.Contains("|I155|1102.1.01.05.00.0.001||0,00|D|1500,00|1100,00|400,00|D|", linhas)
         Assert.Equal({"|I200|9101|28122016|500,00|X|"}, Registros(linhas, "I200"))
         Assert.Equal({"|I250|611.01.1.1.01.00.001||500,00|D|||DESPESA TESTE FCONT||",
                       "|I250|211.01.1.1.01.00.001||500,00|C|||DESPESA TESTE FCONT||"}, Registros(linhas, "I250"))
@@ -96,7 +104,28 @@ Public Class ExportacoesTests
     End Sub
 
     <Fact>
-    Public Sub SpedSemPastaNaoGravaNada()
+    Public Sub SpedCadastraAContaSuperiorQueFaltaEAvisa()
+        ' uma conta analítica nova, com lançamento, sem a conta superior e sem conta referencial
+        classMySQL.ExecutarParametros("insert into ctb.plano_contas (conta,conta_impressao,descricao,grau,tipo,regulatoria,societaria) values ('1102.1.01.05.02.0.001','1102.1.01.05.02.0.001','APLICAÇÃO TESTE',7,'A',1,1)", True)
+        classMySQL.ExecutarParametros("insert into diario (id,data,tipo,partida,anomes,id_origem) values (9101,'2016-12-28','R','S',201612,0)", True)
+        classMySQL.ExecutarParametros("insert into diario_det (id_diario,conta_formatada,valor,descricao_historico_padrao,deb_cred) values (9101,'1102.1.01.05.02.0.001',10,'APLICAÇÃO TESTE','D')", True)
+        Dim frm = AbrirSped("SPED")
+        Dialogos.Responder(pasta)
+
+        frm.btProcessar.PerformClick()
+
+        Assert.Contains("Atenção: Registro não encontrado no ctb_cadastro_cd:" & vbNewLine & vbNewLine & "Conta: 1102.1.01.05.02.0.001" & vbNewLine & "Conta Receita: " & vbNewLine & "Tipo: A", Dialogos.Mensagens)
+        Assert.Contains(Dialogos.Mensagens, Function(m) m.StartsWith("CTB.NET: Existem contas superiores não cadastrada no bloco (I050)."))
+        Assert.StartsWith("CTB.NET: Fim do processamento.", Dialogos.UltimaMensagem)
+        Dim superior = classMySQL.ConsultarParametros("select descricao, grau, tipo from ctb.plano_contas where conta='1102.1.01.05.02.0.000'", True)
+        Assert.Equal("OUTRAS 5 S", superior("descricao").Value & " " & superior("grau").Value & " " & superior("tipo").Value)
+        Assert.Contains("|I050|01012016|01|A|8|1102.1.01.05.02.0.001|1102.1.01.05.02.0.000|APLICAÇÃO TESTE|", LerArquivo("SPED_*.txt"))
+    End Sub
+
+    <Fact>
+    Public Sub SpedComAPastaCanceladaNaoGravaNada()
+        ' a última pasta usada fica no registro e o diálogo abre nela
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\WELDAVIK", "CaminhoArquivo", pasta)
         Dim frm = AbrirSped("SPED")
         Dialogos.Responder(CStr(Nothing))
 
@@ -109,16 +138,18 @@ Public Class ExportacoesTests
     <Fact>
     Public Sub ContasDeExclusaoDoFcontIncluiRetiraELimpa()
         Dim frm = AbrirSped("FCONT")
-        For Each conta In {"6101.1.00.00.00.0.001", "6105.1.00.00.00.0.001"}
+        ' O grupo "Contas FCONT (Exclusões)" vem escondido no designer (Visible = False).
+        frm.GroupBox9.Visible = True
+        For Each conta In {"611.01.1.1.01.00.001", "615.02.1.1.53.00.001"}
             frm.txtContaFCONT.Text = conta
             frm.rbSocietario.Checked = True
             frm.btAdd.PerformClick()
         Next
-        Assert.Equal({"6101.1.00.00.00.0.001 S", "6105.1.00.00.00.0.001 S"}, ContasFcont())
+        Assert.Equal({"611.01.1.1.01.00.001 S", "615.02.1.1.53.00.001 S"}, ContasFcont())
 
         frm.lvConta.Items(0).Selected = True
         frm.btDel.PerformClick()
-        Assert.Equal({"6105.1.00.00.00.0.001 S"}, ContasFcont())
+        Assert.Equal({"615.02.1.1.53.00.001 S"}, ContasFcont())
         Assert.Equal(1, frm.lvConta.Items.Count)
 
         frm.btExcluir.PerformClick()
@@ -201,7 +232,7 @@ Public Class ExportacoesTests
         classMySQL.ExecutarParametros("delete from configuracoes where nome='ANEEL.codigo'", True)
         frm.btExportar.PerformClick()
         Assert.StartsWith("Informação requerida.: É necessário configurar o código ANEEL antes de continuar.", Dialogos.UltimaMensagem)
-        classMySQL.ExecutarParametros("insert into configuracoes (nome,tipo,valor) values ('ANEEL.codigo','String','1234')", True)
+        classMySQL.ExecutarParametros(CodigoAneel, True)
 
         ' 11/2016 sem processar: não há balancete
         frm.dtpMesAno.Value = #11/1/2016#
@@ -250,10 +281,10 @@ Public Class ExportacoesTests
     ''' </summary>
     Private Sub ProcessarSaldosSocietarios()
         Dim pgb As New ToolStripProgressBar
-        modLocal.ProcessarSaldoMensal(201612, pgb, "S", #12/1/2016#, #12/31/2016#, False)
-        modLocal.ProcessarBMP(201612, pgb, "S")
-        modLocal.ProcessarSaldoMensal(201612, pgb, "S", #12/1/2016#, #12/31/2016#, True)
-        modLocal.ProcessarBMP(201613, pgb, "S")
+        CTB.NET.modLocal.ProcessarSaldoMensal(201612, pgb, "S", #12/1/2016#, #12/31/2016#, False)
+        CTB.NET.modLocal.ProcessarBMP(201612, pgb, "S")
+        CTB.NET.modLocal.ProcessarSaldoMensal(201612, pgb, "S", #12/1/2016#, #12/31/2016#, True)
+        CTB.NET.modLocal.ProcessarBMP(201613, pgb, "S")
         Dialogos.Limpar()
     End Sub
 

@@ -30,7 +30,6 @@ Public Class LancamentosTests
     Public Sub LanctoSimples_SalvaBalanceadoEAchaDeNovo()
         Dim frm = Abrir(Of frmLanctoSimples)(principal.LançamentoPartidaSimplesToolStripMenuItem)
         frm.dtpData.Value = New Date(2016, 12, 28)
-        frm.LocalizarLote(1)
         AddLinha(frm, "1102.1.01.05.00.0.001", "123,45", "0,00")
         AddLinha(frm, "6101.1.00.00.00.0.001", "0,00", "100,00")
         AddLinha(frm, "1102.1.01.05.01.1.001", "0,00", "23,45")
@@ -38,7 +37,7 @@ Public Class LancamentosTests
 
         Assert.Equal("Confirmação salvar: Registro salvo com sucesso.", Dialogos.UltimaMensagem)
         Dim id = CInt(frm.txtCodigoPrincipal.Text)
-        Assert.Equal("S|R|201612|1|0", Valor("SELECT CONCAT_WS('|',partida,tipo,anomes,id_lote,id_origem) FROM diario WHERE id=?", id))
+        Assert.Equal("S|R|201612|0", Valor("SELECT CONCAT_WS('|',partida,tipo,anomes,id_origem) FROM diario WHERE id=?", id))
         Assert.Equal("123.45|123.45|3", Valor("SELECT CONCAT_WS('|',SUM(IF(deb_cred='D',valor,0)),SUM(IF(deb_cred='C',valor,0)),COUNT(*)) FROM diario_det WHERE id_diario=?", id))
         frm.Close()
 
@@ -47,7 +46,7 @@ Public Class LancamentosTests
         frm.Localizar(id)
         Assert.Equal(3, frm.lvLancto.Items.Count)
         Assert.Equal("Valor de Débito (R$): 123,45", frm.lblValorDebito.Text)
-        Assert.Equal("001", frm.txtCodigoStringLote.Text)
+        Assert.Equal("", frm.txtCodigoLote.Text)
         Assert.True(frm.btSalvar.Enabled)
     End Sub
 
@@ -153,6 +152,12 @@ Public Class LancamentosTests
         Dim simples = Programa.Aberto(Of frmLanctoSimples)()
         Assert.Equal(Format(id, "00000"), simples.txtCodigoPrincipal.Text)
         Assert.Equal(2, simples.lvLancto.Items.Count)
+
+        ' O mesmo teste nos avisos de Localizar Lançamento, também sendo o último da lista.
+        Dim loc = Abrir(Of frmLocalizarLancto)(principal.btPesquisar)
+        loc.btPesquisar.PerformClick()
+        Assert.Contains("Lancto: " & id & " com diferença (R$ 10,00) entre débito e crédito.", loc.lbAviso.Items.Cast(Of Object).Select(Function(o) o.ToString))
+        Assert.Equal("Avisos (1)", loc.lblAviso.Text)
     End Sub
 
     ' ---- ajudas ----

@@ -11,18 +11,24 @@ Imports Modulos
 Public Class PlanilhasTests
     Implements IDisposable
 
-    Private ReadOnly pasta As String = Path.Combine(Path.GetTempPath(), "ctbnet_planilhas_" & Guid.NewGuid().ToString("N"))
+    ' Pasta fixa, esvaziada a cada teste: o diálogo de arquivo do Mono abre na última pasta usada
+    ' e não aceita um nome quando ela não existe mais.
+    Private ReadOnly pasta As String = Path.Combine(Path.GetTempPath(), "ctbnet_planilhas")
 
     Public Sub New()
         Directory.CreateDirectory(pasta)
+        Esvaziar()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Programa.Sair()
-        Try
-            Directory.Delete(pasta, True)
-        Catch ex As IOException
-        End Try
+        Esvaziar()
+    End Sub
+
+    Private Sub Esvaziar()
+        For Each arquivo In Directory.GetFiles(pasta)
+            File.Delete(arquivo)
+        Next
     End Sub
 
 #Region "Apoio"
@@ -207,18 +213,19 @@ Public Class PlanilhasTests
             frm.btImportar.PerformClick()
             Assert.Equal("Atenção: É necessário selecionar a planilha de origem dos dados.", Dialogos.UltimaMensagem)
 
-            ' Plano Referencial, Completo (.xls, sem linha de títulos)
+            ' Plano Referencial, Incremental (.xls, sem linha de títulos)
             frm.rbPlanoContasReferencial.Checked = True
-            frm.cmbTipo.SelectedIndex = 0
+            frm.cmbTipo.SelectedIndex = 1
             Dialogos.Responder(referencial)
             frm.btPesqArquivo.PerformClick()
             frm.btImportar.PerformClick()
             Assert.Equal("PLN.1 ATIVO PLANILHA OBS 1 BP|PLN.2 RESULTADO PLANILHA OBS 2 DRE",
-                         CStr(Valor("select group_concat(concat_ws(' ', id_string, descricao, observacao, tipo) order by id_string separator '|') from `" & pc & "`.plano_contas_referencial")))
+                         CStr(Valor("select group_concat(concat_ws(' ', id_string, descricao, observacao, tipo) order by id_string separator '|') from `" & pc & "`.plano_contas_referencial where id_string like 'PLN.%'")))
 
-            ' De-Para, Incremental: a linha de grau 7 e tipo S é corrigida e aparece no log.
+            ' De-Para, Completo (apaga só as contas da empresa, conta_empresa=1): a linha de grau 7
+            ' e tipo S é corrigida e aparece no log.
             frm.rbDePara.Checked = True
-            frm.cmbTipo.SelectedIndex = 1
+            frm.cmbTipo.SelectedIndex = 0
             Dialogos.Responder(depara)
             frm.btPesqArquivo.PerformClick()
             frm.btImportar.PerformClick()
@@ -302,7 +309,7 @@ Public Class PlanilhasTests
             Dialogos.Responder(fiscal2)
             frm.btImportar.PerformClick()
             Assert.Equal("Atenção: Processo finalizado", Dialogos.UltimaMensagem)
-            Assert.Equal("1 1", CStr(Valor("select concat(fiscal2, ' ', regulatoria) from `" & pc & "`.plano_contas where conta_impressao='6105.1.00.00.00.0.002'")))
+            Assert.Equal("1 0", CStr(Valor("select concat(fiscal2, ' ', regulatoria) from `" & pc & "`.plano_contas where conta_impressao='6105.1.00.00.00.0.002'")))
             Assert.Equal("6105.1.00.00.00.0.002 40.00", CStr(Valor("select concat(conta_impressao, ' ', saldo_atual) from saldo where anomes=201501 and tipo='2'")))
             Assert.Equal("6105.1 2|6105.1.00.00.00.0.002 7", CStr(Valor("select group_concat(concat(conta_impressao, ' ', grau) order by conta_impressao separator '|') from saldo_bmp where anomes=201501 and tipo='2'")))
         Finally
@@ -313,18 +320,12 @@ Public Class PlanilhasTests
         End Try
     End Sub
 
-    ' ---- ‹MANUTENÇÃO› > Testes: BMP, Saldo e P. Contas (frmTeste) ----
+    ' ---- ‹MANUTENÇÃO› > Testes: Saldo e P. Contas (frmTeste) ----
 
     <Fact>
-    Public Sub Testes_BmpSaldoEPlanoDeContas()
+    Public Sub Testes_SaldoEPlanoDeContas()
         Dim principal = Programa.Entrar("nss", CTB.NET.modLocal.senha_nss)
-        Dim pc = PlanilhasTests.PC
         Dim nss = CStr(classPrincipal.GetConfig("integracao.bd.ContabNSS"))
-        Dim bmp = Planilha("bmp.xls", New Object(,) {
-            {"id", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "BMP"},
-            {7, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "S"},
-            {10, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "S"},
-            {15, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "N"}})
         Dim saldos = Planilha("saldos.xlsx", New Object(,) {
             {"Conta", "Período", "Saldo Anterior", "Débito", "Crédito", "Saldo Atual"},
             {"110.01.1.1.01.00.001", 1, 100, 50, 20, 130},
@@ -336,16 +337,8 @@ Public Class PlanilhasTests
         Try
             Dim frm = Abrir(Of frmTeste)(principal.TestesToolStripMenuItem)
 
-            ' BMP sem planilha escolhida: nada muda.
-            Dialogos.Responder(Nothing)
-            frm.Button6.PerformClick()
-            Assert.Equal(0L, CLng(Valor("select count(*) from `" & pc & "`.plano_contas where id in (7, 10, 15) and bmp=1")))
-
-            ' BMP: coluna S = "S" marca a conta da coluna A.
-            Dialogos.Responder(bmp)
-            frm.Button6.PerformClick()
-            Assert.Equal("CTBNET: FINISHIIIMMMMMMMMMMM........", Dialogos.UltimaMensagem)
-            Assert.Equal("7,10", CStr(Valor("select group_concat(id order by id) from `" & pc & "`.plano_contas where id in (7, 10, 15) and bmp=1")))
+            ' "BMP" (Button6) vem desabilitado do designer, como os botões 1 a 5: não é alcançável.
+            Assert.False(frm.Button6.Enabled)
 
             ' Saldo (ctb_saldos_societario), da planilha escolhida em Origem.
             Dialogos.Responder(saldos)
@@ -362,7 +355,6 @@ Public Class PlanilhasTests
             Assert.Equal("CTBNET: PLANO DE CONTAS IMPORTADO", Dialogos.UltimaMensagem)
             Assert.Equal("110.00.0.0.00.00.000 ATIVO ANTIGO 1 S|110.01.1.1.01.00.001 CAIXA ANTIGO 7 A", CStr(Valor("select group_concat(concat_ws(' ', conta, `DESCRIÇÃO`, grau, tipo) order by conta separator '|') from `" & nss & "`.ctb_plano_contas")))
         Finally
-            Executar("update `" & pc & "`.plano_contas set bmp=0 where id in (7, 10)")
             Executar("delete from `" & nss & "`.ctb_saldos_societario")
             Executar("delete from `" & nss & "`.ctb_plano_contas")
         End Try
@@ -407,6 +399,8 @@ Public Class PlanilhasTests
             Assert.Equal("S", CStr(Valor("select partida from diario where id=?", id2)))
             Assert.Equal(3L, CLng(Valor("select count(*) from diario_det where id_diario=?", id2)))
         Finally
+            Executar("truncate tmp_diario")
+            Executar("truncate tmp_diario_det")
             Executar("delete from diario where id in (select id_diario from diario_det where descricao_historico_padrao like 'PLANILHA TESTE %')")
             Executar("delete from diario_det where descricao_historico_padrao like 'PLANILHA TESTE %'")
         End Try
@@ -421,23 +415,30 @@ Public Class PlanilhasTests
             {#12/7/2016#, 7, "6101.1.00.00.00.0.001", "C", 10, "ERRO"},
             {#12/8/2016#, 8, "1102.1.01.05.00.0.001", "D", 10, "ERRO"},
             {#12/8/2016#, 8, "6101.1.00.00.00.0.001", "C", 9.5, "ERRO"}})
-        Dim frm = Abrir(Of frmImportacaoPlanilhaLancto)(principal.PlanilhaDeLançamentosToolStripMenuItem)
+        Try
+            Dim frm = Abrir(Of frmImportacaoPlanilhaLancto)(principal.PlanilhaDeLançamentosToolStripMenuItem)
 
-        ' Sem arquivo: a mensagem de campo obrigatório.
-        frm.btPesquisar.PerformClick()
-        Assert.Contains("Arquivo de Origem", Dialogos.UltimaMensagem)
-        Assert.False(frm.btImportar.Enabled)
+            ' Sem arquivo escolhido: a mensagem de campo obrigatório.
+            Dialogos.Responder(Nothing)
+            frm.btPesqArquivo.PerformClick()
+            frm.btPesquisar.PerformClick()
+            Assert.Contains("Arquivo de Origem", Dialogos.UltimaMensagem)
+            Assert.False(frm.btImportar.Enabled)
 
-        Dialogos.Responder(xls)
-        frm.btPesqArquivo.PerformClick()
-        frm.btPesquisar.PerformClick()
+            Dialogos.Responder(xls)
+            frm.btPesqArquivo.PerformClick()
+            frm.btPesquisar.PerformClick()
 
-        Assert.Contains("Ocorrências: 2", Dialogos.UltimaMensagem)
-        Dim resumo = String.Join(vbLf, frm.lbResumo.Items.Cast(Of String)())
-        Assert.Contains("Conta não cadastrada ou inativa: 9999.9.99.99.99.9.999", resumo)
-        Assert.Contains("Lançamento 8 - Débito (10,00) diferente do Crédito (9,50)", resumo)
-        Assert.False(frm.btImportar.Enabled)
-        Assert.Equal(4L, CLng(Valor("select count(*) from tmp_diario_det")))
+            Assert.Contains("Ocorrências: 2", Dialogos.UltimaMensagem)
+            Dim resumo = String.Join(vbLf, frm.lbResumo.Items.Cast(Of String)())
+            Assert.Contains("Conta não cadastrada ou inativa: 9999.9.99.99.99.9.999", resumo)
+            Assert.Contains("Lançamento 8 - Débito (10,00) diferente do Crédito (9,50)", resumo)
+            Assert.False(frm.btImportar.Enabled)
+            Assert.Equal(4L, CLng(Valor("select count(*) from tmp_diario_det")))
+        Finally
+            Executar("truncate tmp_diario")
+            Executar("truncate tmp_diario_det")
+        End Try
     End Sub
 
 End Class

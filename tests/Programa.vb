@@ -68,4 +68,25 @@ Public Module Programa
         Dialogos.Esperar(50)
     End Sub
 
+    ''' <summary>Clica um item de menu ou botão da barra e devolve o formulário de tipo T que ele abriu.</summary>
+    Public Function AbrirPeloMenu(Of T As Form)(ByVal item As ToolStripItem) As T
+        item.PerformClick()
+        Dim frm = Aberto(Of T)()
+        Xunit.Assert.NotNull(frm)
+        Return frm
+    End Function
+
+    ''' <summary>O primeiro campo da primeira linha da consulta, como texto invariante ("" se não há).</summary>
+    Public Function ValorSql(ByVal sql As String) As String
+        Dim rs As New ADODB.Recordset
+        Xunit.Assert.True(Modulos.classMySQL.Consultar(sql, rs), sql)
+        If rs.EOF OrElse IsDBNull(rs.Fields(0).Value) Then Return ""
+        Return Convert.ToString(rs.Fields(0).Value, Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>Executa um comando de preparação ou limpeza do teste.</summary>
+    Public Sub ExecutarSql(ByVal sql As String)
+        Xunit.Assert.True(Modulos.classMySQL.Executar(sql, True, False), sql)
+    End Sub
+
 End Module

@@ -190,7 +190,27 @@ Public Class RelatoriosTests
             ' O formato de itensserv é do faturamento: aqui, a lista dos itens cobrados, cada um valendo 50.
             Executar("CREATE OR REPLACE FUNCTION fatwin.buscavaloritem(p_itens TEXT, p_codigo VARCHAR(20)) RETURNS DECIMAL(15,2) DETERMINISTIC NO SQL RETURN IF(FIND_IN_SET(p_codigo, p_itens) > 0, 50, 0)")
 
-            Dim frm = Programa.Entrar("nss", modLocal.senha_nss, "SELRITRA")
+            Dialogos.Iniciar()
+            Dialogos.Limpar()
+            Programa.Sair()
+            Modulos.classMySQL.Desconectar()
+            Programa.ApontarPerfil()
+            Dialogos.AoAbrir(Of frmSelecionarRegional)(
+                Sub(f2)
+                    For Each item As ListViewItem In f2.lvEmpresas.Items
+                        item.Selected = (item.Text = "SELRITRA")
+                    Next
+                    f2.btSelecionar.Enabled = True
+                    f2.btSelecionar.PerformClick()
+                End Sub)
+            Dim frmL = Programa.Padrao(Of frmLogin)()
+            frmL.Show()
+            frmL.txtLogin.Text = "nss"
+            frmL.txtSenha.Text = modLocal.senha_nss
+            frmL.btEntrar.PerformClick()
+            Dialogos.Esperar(300)
+            Dim frm = Programa.Principal()
+            IO.File.WriteAllText("/tmp/rel8-msgs.txt", String.Join(vbLf & "----" & vbLf, Dialogos.Mensagens))
             Assert.Equal("ctb_selritra", Modulos.classPrincipal.strBancoDados)
             Assert.True(frm.CapitalSocialToolStripMenuItem.Available)
 
