@@ -44,7 +44,7 @@ case "${1:-}" in
         mkdir -p ~/Desktop
         set +e
         # um diálogo que nenhum teste responde prenderia o teste: o timeout encerra a rodada
-        timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" mono $BIN/xunit.console.exe $BIN/CTBNET.Tests.dll -parallel none -noshadow -xml /tmp/ctbnet-tests-$CTB_DB_PORT.xml "${@:2}"
+        timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" mono $BIN/xunit.console.exe $BIN/CTBNET.Tests.dll -parallel none -noshadow -noappdomain -xml /tmp/ctbnet-tests-$CTB_DB_PORT.xml "${@:2}"
         rc=$?
         set -e
         bash db/mariadb.sh stop >/dev/null; trap - EXIT   # a última linha é a contagem

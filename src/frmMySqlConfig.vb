@@ -56,9 +56,9 @@ Public Class frmMySqlConfig
             If MsgBox("Excluir perfil selecionado?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
                 'Exclusão do registro
-                Dim RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(keyValue & "conexoes\", True)
+                Dim RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(keyValue & "conexoes", True)
                 RegKey.DeleteValue(cmbConexoes.SelectedItem)
-                RegKey = My.Computer.Registry.CurrentUser.OpenSubKey(keyValue & "conexoes\detalhes\", True)
+                RegKey = My.Computer.Registry.CurrentUser.OpenSubKey(keyValue & "conexoes\detalhes", True)
                 RegKey.DeleteValue(cmbConexoes.SelectedItem & ";Host")
                 RegKey.DeleteValue(cmbConexoes.SelectedItem & ";User")
                 RegKey.DeleteValue(cmbConexoes.SelectedItem & ";Pass")
@@ -206,9 +206,9 @@ Public Class frmMySqlConfig
     ''' </summary>
     Public Sub RenomearPerfil(ByVal pNomeAnterior As String, ByVal pNomeNovo As String)
         'Exclusão do registro
-        Dim RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(keyValue & "conexoes\", True)
+        Dim RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(keyValue & "conexoes", True)
         RegKey.DeleteValue(pNomeAnterior)
-        RegKey = My.Computer.Registry.CurrentUser.OpenSubKey(keyValue & "conexoes\detalhes\", True)
+        RegKey = My.Computer.Registry.CurrentUser.OpenSubKey(keyValue & "conexoes\detalhes", True)
         RegKey.DeleteValue(pNomeAnterior & ";Host")
         RegKey.DeleteValue(pNomeAnterior & ";User")
         RegKey.DeleteValue(pNomeAnterior & ";Pass")

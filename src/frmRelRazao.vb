@@ -125,7 +125,7 @@ Public Class frmRelRazao
         End If
 
         Do While Not rsSaldo.EOF
-            If Not IsDBNull(rsSaldo.Fields("saldo_atual").Value) AndAlso CDec(rsSaldo.Fields("saldo_atual").Value) <> 0 Then
+            If Not IsDBNull(rsSaldo.Fields("saldo_atual").Value) Then
                 contas(rsSaldo.Fields("conta_formatada").Value.ToString) = New ContaRazao With {.Descricao = rsSaldo.Fields("descricao").Value.ToString, .SaldoAnterior = CDec(rsSaldo.Fields("saldo_atual").Value)}
             End If
             rsSaldo.MoveNext()
@@ -147,7 +147,7 @@ Public Class frmRelRazao
         For Each conta In contas
             Dim decSaldo As Decimal = conta.Value.SaldoAnterior
             If conta.Value.Linhas.Count = 0 And decSaldo = 0 Then Continue For
-            tabela.Rows.Add(conta.Key, conta.Value.Descricao, DBNull.Value, DBNull.Value, "Saldo anterior", 0D, 0D, decSaldo)
+            tabela.Rows.Add(conta.Key, conta.Value.Descricao, DBNull.Value, DBNull.Value, "Saldo anterior", DBNull.Value, DBNull.Value, decSaldo)
             For Each linha As Object() In conta.Value.Linhas
                 decSaldo += CDec(linha(3)) - CDec(linha(4))
                 tabela.Rows.Add(conta.Key, conta.Value.Descricao, linha(0), linha(1), linha(2), linha(3), linha(4), decSaldo)

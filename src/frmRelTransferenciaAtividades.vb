@@ -137,7 +137,7 @@ Public Class frmRelTransferenciaAtividades
             ' A failed query and an empty result show different messages.
             If mvarRecordsetRelat.RecordCount > 0 Then
                 Try
-                    mvarReport.Load(My.Application.Info.DirectoryPath & "\rel\relTransferenciaAtividades.rpt")
+                    mvarReport.Load(My.Application.Info.DirectoryPath & "\Rel\relTransferenciaAtividades.rpt")
                 Catch rptFile As Exception
                     MsgBox("O arquivo """"relTransferenciaAtividades.rpt"""" não foi localizado na pasta de relatórios! ", MsgBoxStyle.Critical)
                     Exit Sub

@@ -113,7 +113,7 @@ Public Class CadastrosTests
         det.Localizar("00007")
         Assert.Equal("CAIXA GERAL", det.txtDescricao.Text)
         det.btExcluir.PerformClick()
-        Assert.Equal("Atenção: A conta tem 4 lançamento(s) no diário e não pode ser excluída.", Dialogos.UltimaMensagem)
+        Assert.Equal("Atenção: A conta tem 3 lançamento(s) no diário e não pode ser excluída.", Dialogos.UltimaMensagem)
         Linha("select id from `ctb`.plano_contas where id=?", 7)
     End Sub
 

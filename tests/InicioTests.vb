@@ -9,6 +9,7 @@ Public Class InicioTests
     Public Sub New()
         Dialogos.Iniciar()
         Dialogos.Limpar()
+        Programa.ApontarPerfil()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -17,6 +18,7 @@ Public Class InicioTests
 
     <Fact>
     Public Sub EntrarComSenhaCertaAbreAJanelaPrincipalComOMesAberto()
+        Dim ultimo = ValorSql("SELECT COALESCE(MAX(id), 0) FROM rastreamento")
         Dim principal = Programa.Entrar()
 
         Assert.NotNull(principal)
@@ -26,7 +28,7 @@ Public Class InicioTests
         Assert.Equal("12/2016", principal.labelMesAbertoValor.Text)
         Assert.Equal(New Date(2016, 12, 31), CTB.NET.modLocal.DataFinalAberto)
         Assert.False(principal.MenuManutencao.Visible)
-        Assert.Equal("1", ValorSql("SELECT COUNT(*) FROM rastreamento WHERE mensagem = 'Entrou no sistema.' AND data_hora >= NOW() - INTERVAL 1 MINUTE"))
+        Assert.Equal("1", ValorSql("SELECT COUNT(*) FROM rastreamento WHERE mensagem = 'Entrou no sistema.' AND id > " & ultimo))
     End Sub
 
     <Fact>
@@ -59,7 +61,7 @@ Public Class InicioTests
         Dialogos.AoAbrir(Of frmSelecionarRegional)(
             Sub(f)
                 botaoHabilitado = f.btSelecionar.Enabled
-                f.Close()
+                f.DialogResult = DialogResult.Cancel
             End Sub)
         Dim frmL = Padrao(Of frmLogin)()
         frmL.Show()
@@ -77,7 +79,7 @@ Public Class InicioTests
     Public Sub BlocoDoUpdateTxtRodaUmaVezSo()
         ' update.txt fica ao lado do programa (a pasta do executável de entrada)
         Dim arquivo = Path.Combine(Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly().Location), "update.txt")
-        File.WriteAllText(arquivo, "--- BEG #0001" & vbLf & "INSERT INTO rastreamento (mensagem) VALUES ('bloco 0001')" & vbLf & "/" & vbLf & "--- END" & vbLf)
+        File.WriteAllText(arquivo, "--- BEG #0001" & vbLf & "INSERT INTO rastreamento (mensagem) VALUES ('bloco 0001')" & vbLf & "--- END" & vbLf)
         Try
             Programa.Entrar()
             Programa.Entrar()

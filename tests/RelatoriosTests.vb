@@ -21,6 +21,7 @@ Public Class RelatoriosTests
         Next
         Dialogos.Mensagens.Clear()
         botao.PerformClick()
+        Assert.DoesNotContain(Dialogos.Mensagens, Function(m) m.StartsWith("Erro"))
         Dim frmRel = Programa.Aberto(Of Apoio.UI.frmRelatorio)()
         Return If(frmRel Is Nothing, Nothing, frmRel.cryRpt)
     End Function
@@ -54,7 +55,7 @@ Public Class RelatoriosTests
 
             ' Modelo Normal
             Dim rpt = Imprimir(f.btImprimir)
-            Assert.NotNull(rpt)
+            Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
             Assert.EndsWith("relBMP.rpt", rpt.FileName)
             Assert.Equal("Balancete Regulatório Mensal Padronizado", Cabecalho(rpt, "titulo"))
             Assert.Equal(3200D, Soma(rpt.Dados, "debito", "grau=7"))
@@ -68,7 +69,7 @@ Public Class RelatoriosTests
             ' Normal + Acumulado (12/2016 a 12/2016)
             f.chkAcumulado.Checked = True
             rpt = Imprimir(f.btImprimir)
-            Assert.NotNull(rpt)
+            Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
             Assert.EndsWith("(Acumulado)", Cabecalho(rpt, "titulo"))
             Assert.Equal(3200D, Soma(rpt.Dados, "debito", "grau=7"))
             Assert.Equal(CDbl(rpt.Parametros("pTTDebito")), CDbl(rpt.Parametros("pTTCredito")))
@@ -78,7 +79,7 @@ Public Class RelatoriosTests
             f.chkAcumulado.Checked = False
             f.cmbModelo.SelectedIndex = 1
             rpt = Imprimir(f.btImprimir)
-            Assert.NotNull(rpt)
+            Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
             Assert.EndsWith("relBMPSaldo.rpt", rpt.FileName)
             Assert.Equal(400D, CDec(rpt.Dados.Select("conta_formatada='1102.1.01.05.00.0.001'")(0)("saldo_reg")))
             Assert.Equal(0D, Soma(rpt.Dados, "saldo_reg", "grau=7"))
@@ -97,7 +98,7 @@ Public Class RelatoriosTests
         Dim f = Programa.Aberto(Of frmRelDiario)()
 
         Dim rpt = Imprimir(f.btImprimir)
-        Assert.NotNull(rpt)
+        Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
         Assert.EndsWith("relDiarioPaisagem.rpt", rpt.FileName)
         Assert.Equal("Diário Geral", Cabecalho(rpt, "titulo"))
         Assert.Equal("Período de: 01/12/2016 à 31/12/2016", Cabecalho(rpt, "subtitulo"))
@@ -125,7 +126,7 @@ Public Class RelatoriosTests
             Dim f = Programa.Aberto(Of frmRelTransferenciaAtividades)()
             Dim rpt = Imprimir(f.btImprimir)
 
-            Assert.NotNull(rpt)
+            Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
             Assert.Equal("Relatório de Conferência - Transferência para Atividades", Cabecalho(rpt, "titulo"))
             Assert.Equal(2, rpt.Dados.Rows.Count)
             Assert.All(rpt.Dados.AsEnumerable(), Sub(r) Assert.Equal(9801, CInt(r("id"))))
@@ -150,7 +151,7 @@ Public Class RelatoriosTests
         Dim f = Programa.Aberto(Of frmRelPlanoContas)()
 
         Dim rpt = Imprimir(f.btImprimir)
-        Assert.NotNull(rpt)
+        Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
         Assert.EndsWith("relPlanoContas.rpt", rpt.FileName)
         Assert.Equal("Relatório Cadastral", rpt.Subreports(0).Dados.Rows(0)("titulo"))
         Assert.Equal(CInt(Valor("SELECT COUNT(*) FROM ctb.plano_contas WHERE ativo=1")), rpt.Dados.Rows.Count)
@@ -159,7 +160,7 @@ Public Class RelatoriosTests
         f.cmbModelo.SelectedIndex = 1
         f.cmbTipo.SelectedIndex = 1 ' analíticas
         rpt = Imprimir(f.btImprimir)
-        Assert.NotNull(rpt)
+        Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
         Assert.EndsWith("relPlanoContasRetrato.rpt", rpt.FileName)
         Assert.Equal(6, rpt.Dados.Rows.Count)
         Assert.All(rpt.Dados.AsEnumerable(), Sub(r) Assert.Equal("A", r("tipo")))
@@ -190,27 +191,7 @@ Public Class RelatoriosTests
             ' O formato de itensserv é do faturamento: aqui, a lista dos itens cobrados, cada um valendo 50.
             Executar("CREATE OR REPLACE FUNCTION fatwin.buscavaloritem(p_itens TEXT, p_codigo VARCHAR(20)) RETURNS DECIMAL(15,2) DETERMINISTIC NO SQL RETURN IF(FIND_IN_SET(p_codigo, p_itens) > 0, 50, 0)")
 
-            Dialogos.Iniciar()
-            Dialogos.Limpar()
-            Programa.Sair()
-            Modulos.classMySQL.Desconectar()
-            Programa.ApontarPerfil()
-            Dialogos.AoAbrir(Of frmSelecionarRegional)(
-                Sub(f2)
-                    For Each item As ListViewItem In f2.lvEmpresas.Items
-                        item.Selected = (item.Text = "SELRITRA")
-                    Next
-                    f2.btSelecionar.Enabled = True
-                    f2.btSelecionar.PerformClick()
-                End Sub)
-            Dim frmL = Programa.Padrao(Of frmLogin)()
-            frmL.Show()
-            frmL.txtLogin.Text = "nss"
-            frmL.txtSenha.Text = modLocal.senha_nss
-            frmL.btEntrar.PerformClick()
-            Dialogos.Esperar(300)
-            Dim frm = Programa.Principal()
-            IO.File.WriteAllText("/tmp/rel8-msgs.txt", String.Join(vbLf & "----" & vbLf, Dialogos.Mensagens))
+            Dim frm = Programa.Entrar("nss", modLocal.senha_nss, "SELRITRA")
             Assert.Equal("ctb_selritra", Modulos.classPrincipal.strBancoDados)
             Assert.True(frm.CapitalSocialToolStripMenuItem.Available)
 
@@ -226,7 +207,7 @@ Public Class RelatoriosTests
             Assert.EndsWith("Concluido!", Dialogos.UltimaMensagem)
 
             Dim rpt = Imprimir(f.btImprimirCapital)
-            Assert.NotNull(rpt)
+            Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
             Assert.EndsWith("relCapitalSocial.rpt", rpt.FileName)
             Assert.Equal("Capital", rpt.Parametros("pBotao"))
             Assert.Equal(1, rpt.Dados.Rows.Count)
@@ -236,7 +217,7 @@ Public Class RelatoriosTests
             Assert.Equal(50D, CDec(Val(rpt.Dados.Rows(0)("cap_social"))))
 
             rpt = Imprimir(f.btImprimirFaturas)
-            Assert.NotNull(rpt)
+            Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
             Assert.EndsWith("relCapitalSocialFaturas.rpt", rpt.FileName)
             Assert.Equal(1, rpt.Dados.Rows.Count)
             Assert.Equal("CONSUMIDOR SEM FATURA", rpt.Dados.Rows(0)("nome"))
@@ -268,7 +249,7 @@ Public Class RelatoriosTests
             Assert.Equal(#12/31/2016#, f.dtpFinal.Value.Date)
 
             Dim rpt = Imprimir(f.btImprimir)
-            Assert.NotNull(rpt)
+            Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
             Assert.EndsWith("relRazao.rpt", rpt.FileName)
             Assert.Equal("Razão", Cabecalho(rpt, "titulo"))
             ' 5 contas com movimento, cada uma com a linha do saldo anterior, e os 9 lançamentos
@@ -284,7 +265,7 @@ Public Class RelatoriosTests
             f.txtContaInicial.Text = "1102"
             f.txtContaFinal.Text = "1102"
             rpt = Imprimir(f.btImprimir)
-            Assert.NotNull(rpt)
+            Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
             Assert.Equal({"1102.1.01.05.00.0.001", "1102.1.01.05.01.1.001"}, rpt.Dados.AsEnumerable().Select(Function(r) r("conta_formatada").ToString).Distinct().ToArray())
             caixa = rpt.Dados.Select("conta_formatada='1102.1.01.05.00.0.001'")
             Assert.Equal({1700D, 1600D, 600D}, caixa.Select(Function(r) CDec(r("saldo"))).ToArray())
@@ -317,7 +298,7 @@ Public Class RelatoriosTests
             Dim f = Programa.Aberto(Of frm2014RelPagar)()
             f.dtpMesAno.Value = #12/1/2014#
             Dim rpt = Imprimir(f.btImprimir)
-            Assert.NotNull(rpt)
+            Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
             Assert.EndsWith("rel2014Pagar.rpt", rpt.FileName)
             Assert.Equal("Competência: 12/2014", Cabecalho(rpt, "subtitulo"))
             Assert.Equal(1, rpt.Dados.Rows.Count)
