@@ -41,7 +41,7 @@ case "${1:-}" in
         cp -n "$RUNNER"/xunit.console.exe "$RUNNER"/xunit.console.exe.config "$RUNNER"/xunit.runner.*.dll $BIN/
         rm -f /tmp/ctbnet-tests-$CTB_DB_PORT.xml
         # o diálogo de arquivos do Mono precisa de uma pasta inicial que exista
-        mkdir -p ~/Desktop
+        mkdir -p ~/Desktop; rm -f ~/.mono/mwf_config
         set +e
         # um diálogo que nenhum teste responde prenderia o teste: o timeout encerra a rodada
         timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" mono $BIN/xunit.console.exe $BIN/CTBNET.Tests.dll -parallel none -noshadow -noappdomain -xml /tmp/ctbnet-tests-$CTB_DB_PORT.xml "${@:2}"
@@ -56,6 +56,7 @@ X = '/tmp/ctbnet-tests-%s.xml' % os.environ['CTB_DB_PORT']
 if not os.path.exists(X):
     print("o executor de testes não terminou (sem o XML)", file=sys.stderr)
     print("0 passed, 0 failed")
+    sys.exit(1)
 else:
     a = E.parse(X).getroot().find('assembly')
     falhas = int(a.get('failed')) + int(a.get('errors', '0'))

@@ -86,6 +86,7 @@ Partial Class frmConfiguracoes
         Me.txtCodigoPrincipal.Name = "txtCodigoPrincipal"
         Me.txtCodigoPrincipal.Size = New System.Drawing.Size(150, 20)
         Me.txtCodigoPrincipal.TabIndex = 0
+        Me.txtCodigoPrincipal.Visible = False
         '
         'grpDados
         '

@@ -141,7 +141,8 @@ Public Class CadastrosTests
         Assert.True(IsDBNull(rs("data_arquivo_nire").Value))
 
         ' O logotipo novo, escolhido no diálogo de arquivo.
-        Dim arquivo = Path.Combine(Path.GetTempPath(), "teste-cadastro-logo.png")
+        ' (numa pasta pequena: o diálogo do Mono abre na última pasta usada e lista todo o conteúdo dela)
+        Dim arquivo = Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "ctbnet-cadastros")).FullName, "logo.png")
         Using bmp As New Bitmap(3, 2)
             bmp.Save(arquivo, Imaging.ImageFormat.Png)
         End Using
