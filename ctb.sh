@@ -8,6 +8,8 @@ cd "$(dirname "$0")"
 ROOT=$(pwd)
 export LANG=pt_BR.UTF-8 LC_ALL=pt_BR.UTF-8 MONO_IOMAP=all
 export CTB_DB_PORT=${CTB_DB_PORT:-3307}
+# servidor de atualizações, web services e download da assistência remota: os substitutos locais
+export CTBNET_SERVIDOR="${CTBNET_SERVIDOR:-file://$ROOT/stubs/servidor/}"
 
 instalar() {
     local falta=()
@@ -65,8 +67,6 @@ PY
         exit $rc ;;
     start)
         instalar
-        # servidor de atualizações, web services e download da assistência remota: os substitutos locais
-        export CTBNET_SERVIDOR="${CTBNET_SERVIDOR:-file://$ROOT/stubs/servidor/}"
         [ -f src/bin/Debug/net48/CTBNET.exe ] || compilar src/CTBNET.vbproj
         bash db/mariadb.sh start
         trap 'bash "$ROOT/db/mariadb.sh" stop' EXIT

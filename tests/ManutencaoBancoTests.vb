@@ -183,7 +183,8 @@ Public Class ManutencaoBancoTests
         principal.GerarUpdatedatToolStripMenuItem.PerformClick()
 
         Assert.Contains("Arquivos update.dat e version.dat gerados em", Dialogos.UltimaMensagem)
-        Assert.Equal("1.0.0.0", File.ReadAllText(Path.Combine(pastaPrograma, "version.dat")))
+        ' a versão do programa em execução (o executável de entrada)
+        Assert.Equal(Reflection.Assembly.GetEntryAssembly().GetName().Version.ToString(), File.ReadAllText(Path.Combine(pastaPrograma, "version.dat")))
         Dim linhas = File.ReadAllLines(Path.Combine(pastaPrograma, "update.dat"))
         Assert.Contains("CTBNET.exe;" & Hash(Path.Combine(pastaPrograma, "CTBNET.exe")), linhas)
         Assert.Contains("Rel/relBMP.rpt;" & Hash(Path.Combine(pastaPrograma, "Rel", "relBMP.rpt")), linhas)
@@ -205,8 +206,16 @@ Public Class ManutencaoBancoTests
             "LEIAME-teste.txt;" & Hash(Path.Combine(publicados, "LEIAME-teste.txt")),
             "Rel/novo-teste.rpt;" & Hash(Path.Combine(publicados, "Rel", "novo-teste.rpt"))})
         Servidor(pastaServidor)
-
-        VerificarAtualizacoes()
+        ' O reinício (Application.Restart) inicia de novo o executável de entrada, aqui o executor de
+        ' testes: sem a pasta de trabalho, que é apagada, o Mono não consegue iniciá-lo e o pedido falha.
+        Dim dirAnterior = Environment.CurrentDirectory
+        Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(pasta, "cwd")).FullName
+        Directory.Delete(Environment.CurrentDirectory)
+        Try
+            VerificarAtualizacoes()
+        Finally
+            Environment.CurrentDirectory = dirAnterior
+        End Try
 
         Assert.Equal("S", AutoUpdate.modPrincipal.strAtualizacaoDisponivel)
         Assert.Contains("Existem atualizações disponíveis!", Dialogos.Mensagens(0))
@@ -214,9 +223,7 @@ Public Class ManutencaoBancoTests
         Assert.Equal("versão antiga", File.ReadAllText(Path.Combine(pastaPrograma, "LEIAME-teste.txt.old")))
         Assert.Equal("Relatório novo", File.ReadAllText(Path.Combine(pastaPrograma, "Rel", "novo-teste.rpt")))
         Assert.False(File.Exists(Path.Combine(pastaPrograma, "CTBNET.exe.old")))
-        ' o reinício é pedido (Application.Restart), mas o executor de testes não é um programa que reinicia
         Assert.Contains("O sistema foi atualizado, mas não pôde ser reiniciado.", Dialogos.UltimaMensagem)
-        Assert.Contains("The method 'Restart' is not supported", Dialogos.UltimaMensagem)
     End Sub
 
     <Fact>
