@@ -118,6 +118,8 @@ Public Module Dialogos
                     If Not f.IsHandleCreated OrElse Not f.Visible Then Continue For
                     Dim alvo = f
                     If EhDialogo(f) Then
+                        ' o diálogo de arquivos do Mono ainda se monta depois de aparecer: espera um pouco
+                        If DonoDoDialogo(f) IsNot Nothing AndAlso Not Visto(f) Then Continue For
                         If Not JaAtendido(f) Then alvo.BeginInvoke(New MethodInvoker(Sub() Agir(alvo, AddressOf Atender)))
                     Else
                         Dim acao = TiraAcao(f)
@@ -129,6 +131,19 @@ Public Module Dialogos
             End Try
         Loop
     End Sub
+
+    Private ReadOnly vistos As New Dictionary(Of Form, Date)
+
+    ''' <summary>True se o form está visível há mais de 300 ms.</summary>
+    Private Function Visto(f As Form) As Boolean
+        SyncLock trava
+            For Each k In vistos.Keys.Where(Function(x) x.IsDisposed OrElse Not x.Visible).ToList()
+                vistos.Remove(k)
+            Next
+            If Not vistos.ContainsKey(f) Then vistos(f) = Date.Now
+            Return (Date.Now - vistos(f)).TotalMilliseconds > 300
+        End SyncLock
+    End Function
 
     Private Function FormsAbertos() As List(Of Form)
         Dim lista As New List(Of Form)

@@ -323,7 +323,7 @@ Public Class PlanilhasTests
     ' ---- ‹MANUTENÇÃO› > Testes: Saldo e P. Contas (frmTeste) ----
 
     <Fact>
-    Public Sub Testes_SaldoEPlanoDeContas()
+    Public Sub Testes_SaldoPlanoDeContasEDiario()
         Dim principal = Programa.Entrar("nss", CTB.NET.modLocal.senha_nss)
         Dim nss = CStr(classPrincipal.GetConfig("integracao.bd.ContabNSS"))
         Dim saldos = Planilha("saldos.xlsx", New Object(,) {
@@ -334,6 +334,11 @@ Public Class PlanilhasTests
             {"Conta", "Descrição", "Grau", "Tipo"},
             {"110.00.0.0.00.00.000", "ATIVO ANTIGO", 1, "S"},
             {"110.01.1.1.01.00.001", "CAIXA ANTIGO", 7, "A"}})
+        ' Diário: A conta, C data, D valor, F DB/CR, G histórico, O cód. histórico, P forma (0 = partida simples)
+        Dim diario = Planilha("diario.xlsx", New Object(,) {
+            {"Conta", Nothing, "Data", "Valor", Nothing, "Tipo", "Histórico", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "HP", "Forma"},
+            {"110.01.1.1.01.00.001", Nothing, New Date(2014, 3, 10), 75, Nothing, "DB", "VENDA", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "1", 0},
+            {"310.01.1.1.01.00.001", Nothing, New Date(2014, 3, 10), 75, Nothing, "CR", "VENDA", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "1", 0}})
         Try
             Dim frm = Abrir(Of frmTeste)(principal.TestesToolStripMenuItem)
 
@@ -354,7 +359,16 @@ Public Class PlanilhasTests
             frm.Button14.PerformClick()
             Assert.Equal("CTBNET: PLANO DE CONTAS IMPORTADO", Dialogos.UltimaMensagem)
             Assert.Equal("110.00.0.0.00.00.000 ATIVO ANTIGO 1 S|110.01.1.1.01.00.001 CAIXA ANTIGO 7 A", CStr(Valor("select group_concat(concat_ws(' ', conta, `DESCRIÇÃO`, grau, tipo) order by conta separator '|') from `" & nss & "`.ctb_plano_contas")))
+
+            ' Diário (ctb_diario_header/details): um lançamento, fechado quando débitos = créditos
+            Dialogos.Responder(diario)
+            frm.Button13.PerformClick()
+            frm.Button12.PerformClick()
+            Assert.Equal("1 2014-03-10 S", CStr(Valor("select concat_ws(' ', count(*), min(data_lcto), min(forma_lcto)) from `" & nss & "`.ctb_diario_header")))
+            Assert.Equal("110.01.1.1.01.00.001 75.00 D|310.01.1.1.01.00.001 75.00 C", CStr(Valor("select group_concat(concat_ws(' ', nr_conta, valor, tipo_lcto) order by nr_conta separator '|') from `" & nss & "`.ctb_diario_details")))
         Finally
+            Executar("delete from `" & nss & "`.ctb_diario_details")
+            Executar("delete from `" & nss & "`.ctb_diario_header")
             Executar("delete from `" & nss & "`.ctb_saldos_societario")
             Executar("delete from `" & nss & "`.ctb_plano_contas")
         End Try
