@@ -30,22 +30,23 @@ Public Class LancamentosTests
     Public Sub LanctoSimples_SalvaBalanceadoEAchaDeNovo()
         Dim frm = Abrir(Of frmLanctoSimples)(principal.LançamentoPartidaSimplesToolStripMenuItem)
         frm.dtpData.Value = New Date(2016, 12, 28)
-        AddLinha(frm, "1102.1.01.05.00.0.001", "123,45", "0,00")
-        AddLinha(frm, "6101.1.00.00.00.0.001", "0,00", "100,00")
-        AddLinha(frm, "1102.1.01.05.01.1.001", "0,00", "23,45")
+        ' valores digitados como o usuário brasileiro: milhar com ponto, decimais com vírgula
+        AddLinha(frm, "1102.1.01.05.00.0.001", "1.234,56", "0,00")
+        AddLinha(frm, "6101.1.00.00.00.0.001", "0,00", "1.111,11")
+        AddLinha(frm, "1102.1.01.05.01.1.001", "0,00", "123,45")
         frm.btSalvar.PerformClick()
 
         Assert.Equal("Confirmação salvar: Registro salvo com sucesso.", Dialogos.UltimaMensagem)
         Dim id = CInt(frm.txtCodigoPrincipal.Text)
         Assert.Equal("S|R|201612|0", Valor("SELECT CONCAT_WS('|',partida,tipo,anomes,id_origem) FROM diario WHERE id=?", id))
-        Assert.Equal("123.45|123.45|3", Valor("SELECT CONCAT_WS('|',SUM(IF(deb_cred='D',valor,0)),SUM(IF(deb_cred='C',valor,0)),COUNT(*)) FROM diario_det WHERE id_diario=?", id))
+        Assert.Equal("1234.56|1234.56|3", Valor("SELECT CONCAT_WS('|',SUM(IF(deb_cred='D',valor,0)),SUM(IF(deb_cred='C',valor,0)),COUNT(*)) FROM diario_det WHERE id_diario=?", id))
         frm.Close()
 
         ' Achado de novo pela barra: Localizar (o Enter no código) reabre o lançamento com as três linhas.
         frm = Abrir(Of frmLanctoSimples)(principal.btLanctoPartidaSimples)
         frm.Localizar(id)
         Assert.Equal(3, frm.lvLancto.Items.Count)
-        Assert.Equal("Valor de Débito (R$): 123,45", frm.lblValorDebito.Text)
+        Assert.Equal("Valor de Débito (R$): 1.234,56", frm.lblValorDebito.Text)
         Assert.Equal("", frm.txtCodigoLote.Text)
         Assert.True(frm.btSalvar.Enabled)
     End Sub
