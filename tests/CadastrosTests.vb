@@ -170,6 +170,8 @@ Public Class CadastrosTests
         Clicar(frm, "btSalvar")
         Assert.Equal("Informação requerida: Preencha o(s) campo(s):" & vbCrLf & vbCrLf & "- Nome" & vbCrLf & "- Login" & vbCrLf & "- Senha", Dialogos.UltimaMensagem)
 
+        ' a chave que ainda não existe devolve o padrão pedido; gravada, o valor do tipo gravado
+        Assert.Equal(7, classPrincipal.GetConfig("teste.cad.b", 7))
         For Each letra In {"a", "b"}
             Clicar(frm, "btNovo")
             Controle(Of TextBox)(frm, "txtNome").Text = "Teste cadastro usuário " & letra
@@ -254,6 +256,8 @@ Public Class CadastrosTests
         Clicar(frm, "btSalvar")
         Assert.Equal("Informação requerida: Preencha o(s) campo(s):" & vbCrLf & vbCrLf & "- Nome" & vbCrLf & "- Tipo", Dialogos.UltimaMensagem)
 
+        ' a chave que ainda não existe devolve o padrão pedido; gravada, o valor do tipo gravado
+        Assert.Equal(7, classPrincipal.GetConfig("teste.cad.b", 7))
         For Each letra In {"a", "b"}
             Clicar(frm, "btNovo")
             Controle(Of TextBox)(frm, "txtNome").Text = "teste.cad." & letra
@@ -263,7 +267,7 @@ Public Class CadastrosTests
             Clicar(frm, "btSalvar")
             Assert.Equal(SALVO, Dialogos.UltimaMensagem)
         Next
-        Assert.Equal(42, classPrincipal.GetConfig("teste.cad.b"))
+        Assert.Equal(42, classPrincipal.GetConfig("teste.cad.b", 7))
         Assert.Equal("abc", classPrincipal.GetConfig("teste.cad.a"))
 
         Clicar(frm, "btNovo")

@@ -104,4 +104,14 @@ Public Class InicioTests
         Assert.Null(Programa.Principal())
     End Sub
 
+    <Fact>
+    Public Sub SairFechaAJanelaPrincipal()
+        Dim principal = Programa.Entrar()
+
+        principal.SairToolStripMenuItem.PerformClick()
+        Dialogos.Esperar(100)
+
+        Assert.Null(Programa.Principal())
+    End Sub
+
 End Class
