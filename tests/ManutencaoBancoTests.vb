@@ -360,4 +360,25 @@ Public Class ManutencaoBancoTests
 
 #End Region
 
+    <Fact>
+    Public Sub BackupDiarioFeitoAoEntrarQuandoConfigurado()
+        Dim pastaBackup = Path.Combine(pastaPrograma, "backup")
+        If Directory.Exists(pastaBackup) Then Directory.Delete(pastaBackup, True)
+        classPrincipal.SetConfig("sistema.backup.backupAutomatico", "Boolean", True)
+        Try
+            Programa.Entrar()
+
+            Dim arquivos = Directory.GetFiles(pastaBackup, "*.dds").Select(Function(a) Path.GetFileName(a)).ToList()
+            Assert.Contains(arquivos, Function(a) a.StartsWith("CTB_DEMO "))
+            Assert.Contains(arquivos, Function(a) a.StartsWith("CTB "))
+            ' o .dds é o dump compactado: descompactado, é o SQL do banco da empresa
+            Dim dds = Directory.GetFiles(pastaBackup, "CTB_DEMO *.dds").First()
+            classPrincipal.DescompactarArquivos(dds, Path.Combine(pasta, "empresa.sql"), False)
+            Assert.Contains("CREATE TABLE `diario`", File.ReadAllText(Path.Combine(pasta, "empresa.sql")))
+        Finally
+            classPrincipal.SetConfig("sistema.backup.backupAutomatico", "Boolean", False)
+            If Directory.Exists(pastaBackup) Then Directory.Delete(pastaBackup, True)
+        End Try
+    End Sub
+
 End Class
