@@ -50,6 +50,8 @@ case "${1:-}" in
         rc=$?
         set -e
         bash db/mariadb.sh stop >/dev/null; trap - EXIT   # a última linha é a contagem
+        # o resultado é o do XML: o Mono pode sair com erro depois de gravá-lo, ao finalizar formulários
+        [ $rc -eq 0 ] || echo "(o executor de testes saiu com o código $rc)"
         echo
         python3 - <<'PY'
 import os, sys
@@ -63,8 +65,9 @@ else:
     a = E.parse(X).getroot().find('assembly')
     falhas = int(a.get('failed')) + int(a.get('errors', '0'))
     print(f"{a.get('passed')} passed, {falhas} failed")
+    sys.exit(1 if falhas or int(a.get('total')) == 0 else 0)
 PY
-        exit $rc ;;
+        ;;
     start)
         instalar
         [ -f src/bin/Debug/net48/CTBNET.exe ] || compilar src/CTBNET.vbproj

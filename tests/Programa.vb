@@ -65,6 +65,9 @@ Public Module Programa
         For Each f In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
             f.Close()
         Next
+        ' A escolha da empresa é aberta com ShowDialog, que só esconde o form ao fechar: descartado
+        ' aqui, ele não fica para o finalizador, que no fim do processo mexeria no dono já descartado.
+        Padrao(Of frmSelecionarRegional)().Dispose()
         Dialogos.Esperar(50)
     End Sub
 
