@@ -114,4 +114,29 @@ Public Class InicioTests
         Assert.Null(Programa.Principal())
     End Sub
 
+    <Fact>
+    Public Sub ConfigurarConexaoPeloLoginVoltaAoLogin()
+        Dim frmL = Padrao(Of frmLogin)()
+        frmL.Show()
+
+        frmL.btConexao.PerformClick()
+        Dim cfg = Programa.Aberto(Of frmMySqlConfig)()
+        Assert.False(frmL.Visible)
+        Try
+            cfg.InserirPerfil("Teste Login")
+            cfg.btConfirmar.PerformClick()
+
+            Assert.True(Padrao(Of frmLogin)().Visible)
+            Assert.Equal("Teste Login", My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Fabrikam Labs\CTB.NET", "MySqlPerfil", ""))
+        Finally
+            Dim chave = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Fabrikam Labs\CTB.NET\conexoes", True)
+            chave.DeleteValue("Teste Login", False)
+            chave = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Fabrikam Labs\CTB.NET\conexoes\detalhes", True)
+            For Each detalhe In {"Host", "User", "Pass", "Port"}
+                chave.DeleteValue("Teste Login;" & detalhe, False)
+            Next
+            Programa.ApontarPerfil()
+        End Try
+    End Sub
+
 End Class
