@@ -40,18 +40,7 @@ Public Class CadastrosTests
         classMySQL.Executar("delete from configuracoes where nome like 'teste.cad%'")
     End Sub
 
-    Private Function AbrirPeloMenu(Of T As Form)(ByVal item As ToolStripItem) As T
-        item.PerformClick()
-        Dim frm = Programa.Aberto(Of T)()
-        Assert.NotNull(frm)
-        Return frm
-    End Function
-
     ' Os formulários do Apoio.UI não mostram seus controles aos testes: acha pelo nome.
-    Private Shared Function Controle(Of T As Control)(ByVal frm As Form, ByVal nome As String) As T
-        Return CType(frm.Controls.Find(nome, True).Single(), T)
-    End Function
-
     Private Shared Sub Clicar(ByVal frm As Form, ByVal botao As String)
         frm.Controls.OfType(Of ToolStrip)().First().Items(botao).PerformClick()
     End Sub

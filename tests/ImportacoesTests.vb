@@ -27,9 +27,9 @@ Public Class ImportacoesTests
     Public Sub Dispose() Implements IDisposable.Dispose
         Programa.Sair()
         For Each t In guardadas
-            Executar("DELETE FROM " & t)
-            Executar("INSERT INTO " & t & " SELECT * FROM " & Copia(t))
-            Executar("DROP TABLE " & Copia(t))
+            ExecutarSql("DELETE FROM " & t)
+            ExecutarSql("INSERT INTO " & t & " SELECT * FROM " & Copia(t))
+            ExecutarSql("DROP TABLE " & Copia(t))
         Next
         For Each arquivo In Directory.GetFiles(pasta)
             File.Delete(arquivo)
@@ -60,9 +60,9 @@ Public Class ImportacoesTests
     ''' <summary>Copia as tabelas ([banco.]tabela) para [banco.]copia_tabela; Dispose as devolve.</summary>
     Private Sub Guardar(ByVal ParamArray tabelas() As String)
         For Each t In tabelas
-            Executar("DROP TABLE IF EXISTS " & Copia(t))
-            Executar("CREATE TABLE " & Copia(t) & " LIKE " & t)
-            Executar("INSERT INTO " & Copia(t) & " SELECT * FROM " & t)
+            ExecutarSql("DROP TABLE IF EXISTS " & Copia(t))
+            ExecutarSql("CREATE TABLE " & Copia(t) & " LIKE " & t)
+            ExecutarSql("INSERT INTO " & Copia(t) & " SELECT * FROM " & t)
             guardadas.Add(t)
         Next
     End Sub
@@ -100,10 +100,6 @@ Public Class ImportacoesTests
         Return Convert.ToString(rs.Fields(0).Value, Globalization.CultureInfo.InvariantCulture)
     End Function
 
-    Private Shared Sub Executar(ByVal sql As String, ByVal ParamArray p() As Object)
-        Assert.True(classMySQL.ExecutarParametros(sql, False, p) >= 0, sql)
-    End Sub
-
 #End Region
 
     ' ---- Importação > Arquivo de Lançamentos (frmImportacaoTxtLancto) ----
@@ -112,7 +108,7 @@ Public Class ImportacoesTests
     Public Sub ArquivoDeLancamentos_ImportaDuasVezesSemDuplicar()
         principal = Programa.Entrar()
         Guardar("diario", "diario_det", "tmp_diario", "tmp_diario_det", PC & ".plano_contas_antigo")
-        Executar("INSERT INTO " & PC & ".plano_contas_antigo (conta_formatada, descricao, grau, tipo, ativo, id_plano_contas) VALUES " &
+        ExecutarSql("INSERT INTO " & PC & ".plano_contas_antigo (conta_formatada, descricao, grau, tipo, ativo, id_plano_contas) VALUES " &
                  "('110.01.1.1.01.00.001','CAIXA',7,'N',1,7), ('611.01.1.0.00.00.001','RESIDENCIAL',7,'N',1,20), ('615.01.1.0.00.00.001','EXPEDIENTE',7,'N',1,23)")
         Dim semDePara = GravarTxt("sem_depara.txt",
             "C;5009;07/12/2016;R;D;;1;LOTE DEMO;TXT",
@@ -163,11 +159,11 @@ Public Class ImportacoesTests
     Public Sub ImportacaoContab_GrupoPlanoAntigoLoteEHistorico()
         Dim frm = AbrirContab()
         Guardar("grupo", "grupo_det", "lote", "historico_padrao", PC & ".plano_contas_antigo", NSS & ".ctb_plano_contas", NSS & ".ctb_hp", "db_demo.ctb_lote", "db_demo.ctb_cadastro_dc")
-        Executar("INSERT INTO db_demo.ctb_cadastro_dc (id, nome, somatorio, tipo, calculo) VALUES ('10','ATIVO TOTAL','S','BP','11,12'), ('11','CIRCULANTE','N','BP',''), ('12','NÃO CIRCULANTE','N','BP',NULL)")
-        Executar("INSERT INTO " & NSS & ".ctb_plano_contas (CONTA, `DESCRIÇÃO`, GRAU, TIPO, STATUS, regulatoria, societaria) VALUES " &
+        ExecutarSql("INSERT INTO db_demo.ctb_cadastro_dc (id, nome, somatorio, tipo, calculo) VALUES ('10','ATIVO TOTAL','S','BP','11,12'), ('11','CIRCULANTE','N','BP',''), ('12','NÃO CIRCULANTE','N','BP',NULL)")
+        ExecutarSql("INSERT INTO " & NSS & ".ctb_plano_contas (CONTA, `DESCRIÇÃO`, GRAU, TIPO, STATUS, regulatoria, societaria) VALUES " &
                  "('110.00.0.0.00.00.000','ATIVO',1,'A','ATIVA','S','S'), ('110.01.1.1.01.00.001','CAIXA',7,'N','INATIVA','S','N')")
-        Executar("INSERT INTO db_demo.ctb_lote (COD_LOTE, DESC_LOTE, PERIODO, ABERTO_FECHADO, TIPO) VALUES ('050','LOTE ANTIGO','11/2016','F','PRINCIPAL')")
-        Executar("INSERT INTO " & NSS & ".ctb_hp (`Cod_HPadrão`, `Desc_HPadrão`) VALUES ('010','PAGAMENTO DE FORNECEDOR'), ('011','RECEBIMENTO DE CLIENTE')")
+        ExecutarSql("INSERT INTO db_demo.ctb_lote (COD_LOTE, DESC_LOTE, PERIODO, ABERTO_FECHADO, TIPO) VALUES ('050','LOTE ANTIGO','11/2016','F','PRINCIPAL')")
+        ExecutarSql("INSERT INTO " & NSS & ".ctb_hp (`Cod_HPadrão`, `Desc_HPadrão`) VALUES ('010','PAGAMENTO DE FORNECEDOR'), ('011','RECEBIMENTO DE CLIENTE')")
         frm.chkGrupo.Checked = True
         frm.chkPlanoContas.Checked = True
         frm.chkLote.Checked = True
@@ -191,13 +187,13 @@ Public Class ImportacoesTests
         Dim frm = AbrirContab()
         Guardar("diario", "diario_det", "plano_de_para", "lote", "historico_padrao", PC & ".plano_contas", PC & ".plano_contas_antigo",
                 NSS & ".ctb_plano_contas", NSS & ".ctb_diario_header", NSS & ".ctb_diario_details")
-        Executar("INSERT INTO " & PC & ".plano_contas_antigo (conta_formatada, descricao, grau, tipo, ativo, id_plano_contas) VALUES " &
+        ExecutarSql("INSERT INTO " & PC & ".plano_contas_antigo (conta_formatada, descricao, grau, tipo, ativo, id_plano_contas) VALUES " &
                  "('110.01.1.1.01.00.001','CAIXA',7,'N',1,7), ('611.01.1.0.00.00.001','RESIDENCIAL',7,'N',1,20)")
-        Executar("INSERT INTO " & NSS & ".ctb_plano_contas (CONTA, `DESCRIÇÃO`, GRAU, TIPO, STATUS, regulatoria, societaria) VALUES " &
+        ExecutarSql("INSERT INTO " & NSS & ".ctb_plano_contas (CONTA, `DESCRIÇÃO`, GRAU, TIPO, STATUS, regulatoria, societaria) VALUES " &
                  "('615.01.1.0.00.00.009','MATERIAL DIVERSO',7,'N','ATIVA','S','N'), ('615.01.1.0.00.00.010','MATERIAL DE LIMPEZA',7,'N','ATIVA','S','S')")
-        Executar("INSERT INTO " & NSS & ".ctb_diario_header (id_header, data_lcto, forma_lcto, lcto_societario, nr_lote, program_ident, cod_ident, cod_lcto_ident) VALUES " &
+        ExecutarSql("INSERT INTO " & NSS & ".ctb_diario_header (id_header, data_lcto, forma_lcto, lcto_societario, nr_lote, program_ident, cod_ident, cod_lcto_ident) VALUES " &
                  "(9000,'2016-10-31','D','N','001','CONTAB','0','LC'), (9001,'2016-11-10','D','N','001','CONTAB','0','LC'), (9002,'2016-11-20','S','S','001','CONTAB','0','LC')")
-        Executar("INSERT INTO " & NSS & ".ctb_diario_details (id_header, nr_conta, valor, tipo_lcto, cod_hp, desc_hp) VALUES " &
+        ExecutarSql("INSERT INTO " & NSS & ".ctb_diario_details (id_header, nr_conta, valor, tipo_lcto, cod_hp, desc_hp) VALUES " &
                  "(9000,'110.01.1.1.01.00.001',1.00,'D','',''), " &
                  "(9001,'110.01.1.1.01.00.001',500.00,'D','001','RECEBIMENTO ANTIGO'), (9001,'611.01.1.0.00.00.001',500.00,'C','',''), " &
                  "(9002,'615.01.1.0.00.00.009',80.00,'D','',''), (9002,'615.01.1.0.00.00.010',20.00,'D','',''), (9002,'110.01.1.1.01.00.001',100.00,'C','','')")
@@ -276,13 +272,13 @@ Public Class ImportacoesTests
     Public Sub ImportacaoContab_SaldoDoBanco()
         Dim frm = AbrirContab()
         Guardar("saldo", "saldo_antigo", "plano_de_para", PC & ".plano_contas_antigo", NSS & ".ctb_saldos", NSS & ".ctb_saldos_societario", NSS & ".ctb_plano_contas")
-        Executar("INSERT INTO " & PC & ".plano_contas_antigo (conta_formatada, descricao, grau, tipo, ativo, id_plano_contas) VALUES " &
+        ExecutarSql("INSERT INTO " & PC & ".plano_contas_antigo (conta_formatada, descricao, grau, tipo, ativo, id_plano_contas) VALUES " &
                  "('110.01.1.1.01.00.001','CAIXA',7,'N',1,7), ('110.01.1.1.01.00.002','CAIXA 2',7,'N',1,7), ('611.01.1.0.00.00.001','RESIDENCIAL',7,'N',1,20), ('615.01.1.0.00.00.009','MATERIAL DIVERSO',7,'N',1,NULL)")
-        Executar("INSERT INTO " & NSS & ".ctb_plano_contas (CONTA, `DESCRIÇÃO`) VALUES ('615.01.1.0.00.00.009','MATERIAL DIVERSO')")
-        Executar("INSERT INTO " & NSS & ".ctb_saldos (CONTA, PERIODO, SALDOANTERIOR, DEBITO, CREDITO, SALDOATUAL) VALUES " &
+        ExecutarSql("INSERT INTO " & NSS & ".ctb_plano_contas (CONTA, `DESCRIÇÃO`) VALUES ('615.01.1.0.00.00.009','MATERIAL DIVERSO')")
+        ExecutarSql("INSERT INTO " & NSS & ".ctb_saldos (CONTA, PERIODO, SALDOANTERIOR, DEBITO, CREDITO, SALDOATUAL) VALUES " &
                  "('110.01.1.1.01.00.001','2016-11-01',100,500,80,520), ('110.01.1.1.01.00.002','2016-11-01',10,5,0,15), ('611.01.1.0.00.00.001','2016-11-01',0,0,500,-500), " &
                  "('615.01.1.0.00.00.009','2016-11-01',0,80,0,80), ('999.99.9.9.99.99.999','2016-11-01',0,1,0,1), ('110.01.1.1.01.00.001','2016-10-01',0,100,0,100)")
-        Executar("INSERT INTO " & NSS & ".ctb_saldos_societario (CONTA, PERIODO, SALDOANTERIOR, DEBITO, CREDITO, SALDOATUAL) VALUES ('611.01.1.0.00.00.001','2016-11-01',0,0,300,-300)")
+        ExecutarSql("INSERT INTO " & NSS & ".ctb_saldos_societario (CONTA, PERIODO, SALDOANTERIOR, DEBITO, CREDITO, SALDOATUAL) VALUES ('611.01.1.0.00.00.001','2016-11-01',0,0,300,-300)")
         frm.chkSaldo.Checked = True
         frm.dtpMesAno.Value = #11/1/2016#
         Dialogos.Responder(MsgBoxResult.Ok, MsgBoxResult.No)
@@ -309,7 +305,7 @@ Public Class ImportacoesTests
         frm.dtpMesAnoBMP.Value = #12/1/2014#
 
         ' Sem arquivo: nada muda.
-        Executar("INSERT INTO saldo_bmp_antigo (anomes, conta_impressao) VALUES (201411, 'X')")
+        ExecutarSql("INSERT INTO saldo_bmp_antigo (anomes, conta_impressao) VALUES (201411, 'X')")
         Dialogos.Responder(Nothing)
         frm.btImportar.PerformClick()
         Assert.Equal("1", Valor("SELECT COUNT(*) FROM saldo_bmp_antigo"))
@@ -329,12 +325,12 @@ Public Class ImportacoesTests
         Dim frm = AbrirContab()
         Guardar("diario", "diario_det", "plano_de_para", PC & ".plano_contas_antigo", NSS & ".ctb_diario_header", NSS & ".ctb_diario_details")
         ' De-Para das contas 7 e 20, como a importação do Diário grava (id_empresa da empresa).
-        Executar("INSERT INTO " & PC & ".plano_contas_antigo (id_empresa, conta_formatada, descricao, grau, tipo, ativo, id_plano_contas) VALUES " &
+        ExecutarSql("INSERT INTO " & PC & ".plano_contas_antigo (id_empresa, conta_formatada, descricao, grau, tipo, ativo, id_plano_contas) VALUES " &
                  "(?,'110.01.1.1.01.00.001','CAIXA',7,'N',1,7), (?,'611.01.1.0.00.00.001','RESIDENCIAL',7,'N',1,20)", CTB.NET.modLocal.intIdEmpresa, CTB.NET.modLocal.intIdEmpresa)
-        Executar("INSERT INTO " & NSS & ".ctb_diario_header (id_header, data_lcto) VALUES (9000,'2016-09-30'), (9005,'2016-10-20')")
-        Executar("INSERT INTO diario (data,tipo,partida,anomes,id_lote,id_string_lote,descricao_lote,id_origem,descricao_origem,string_origem) VALUES ('2016-10-15','R','D',201610,1,'001','LOTE',0,'Lançamento Manual','OUTROS')")
+        ExecutarSql("INSERT INTO " & NSS & ".ctb_diario_header (id_header, data_lcto) VALUES (9000,'2016-09-30'), (9005,'2016-10-20')")
+        ExecutarSql("INSERT INTO diario (data,tipo,partida,anomes,id_lote,id_string_lote,descricao_lote,id_origem,descricao_origem,string_origem) VALUES ('2016-10-15','R','D',201610,1,'001','LOTE',0,'Lançamento Manual','OUTROS')")
         Dim id = Valor("SELECT MAX(id) FROM diario")
-        Executar("INSERT INTO diario_det (id_diario,id_conta,descricao_conta,conta_formatada,valor,descricao_historico_padrao,deb_cred) VALUES " &
+        ExecutarSql("INSERT INTO diario_det (id_diario,id_conta,descricao_conta,conta_formatada,valor,descricao_historico_padrao,deb_cred) VALUES " &
                  "(?,7,'CAIXA GERAL','1102.1.01.05.00.0.001',90,'VENDA','D'), (?,20,'FORNECIMENTO - RESIDENCIAL','6101.1.00.00.00.0.001',60,'VENDA','C'), " &
                  "(?,23,'MATERIAL DE EXPEDIENTE','6105.1.00.00.00.0.001',20,'VENDA','C'), (?,15,'FORNECEDORES DE MATERIAIS','2101.1.00.00.00.0.001',10,'VENDA','C')", id, id, id, id)
         frm.dtpInicio.Value = #10/1/2016#

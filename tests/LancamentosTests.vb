@@ -21,9 +21,9 @@ Public Class LancamentosTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Programa.Sair()
-        Executar("DELETE FROM diario_det WHERE id_diario > ?", ultimoDiario)
-        Executar("DELETE FROM diario WHERE id > ?", ultimoDiario)
-        Executar("DELETE FROM lote WHERE id = 9001")
+        ExecutarSql("DELETE FROM diario_det WHERE id_diario > ?", ultimoDiario)
+        ExecutarSql("DELETE FROM diario WHERE id > ?", ultimoDiario)
+        ExecutarSql("DELETE FROM lote WHERE id = 9001")
     End Sub
 
     <Fact>
@@ -110,7 +110,7 @@ Public Class LancamentosTests
 
     <Fact>
     Public Sub LanctoExclusao_ExcluiOsDoLoteComAsLinhas()
-        Executar("INSERT INTO lote (id,id_string,descricao,anomes,status,tipo,ativo) VALUES (9001,'EXC','LOTE A EXCLUIR',201612,'A','P',1)")
+        ExecutarSql("INSERT INTO lote (id,id_string,descricao,anomes,status,tipo,ativo) VALUES (9001,'EXC','LOTE A EXCLUIR',201612,'A','P',1)")
         Dim a = NovoLancamento(New Date(2016, 12, 2), 9001, 50D, 50D)
         Dim b = NovoLancamento(New Date(2016, 12, 30), 9001, 70D, 70D)
         Dim fora = NovoLancamento(New Date(2016, 12, 30), 0, 10D, 10D)
@@ -174,10 +174,10 @@ Public Class LancamentosTests
 
     ''' <summary>Um lançamento simples manual gravado direto no banco (D na conta 7, C na 20).</summary>
     Private Shared Function NovoLancamento(ByVal data As Date, ByVal lote As Integer, ByVal debito As Decimal, ByVal credito As Decimal) As Integer
-        Executar("INSERT INTO diario (data,tipo,partida,anomes,id_lote,id_string_lote,descricao_lote,id_origem,descricao_origem) VALUES (?,'R','S',201612,?,'','',0,'Lançamento Manual')", data, lote)
+        ExecutarSql("INSERT INTO diario (data,tipo,partida,anomes,id_lote,id_string_lote,descricao_lote,id_origem,descricao_origem) VALUES (?,'R','S',201612,?,'','',0,'Lançamento Manual')", data, lote)
         Dim id = CInt(Valor("SELECT MAX(id) FROM diario"))
-        Executar("INSERT INTO diario_det (id_diario,id_conta,descricao_conta,conta_formatada,valor,descricao_historico_padrao,deb_cred) VALUES (?,7,'CAIXA GERAL','1102.1.01.05.00.0.001',?,'TESTE','D')", id, debito)
-        Executar("INSERT INTO diario_det (id_diario,id_conta,descricao_conta,conta_formatada,valor,descricao_historico_padrao,deb_cred) VALUES (?,20,'FORNECIMENTO - RESIDENCIAL','6101.1.00.00.00.0.001',?,'TESTE','C')", id, credito)
+        ExecutarSql("INSERT INTO diario_det (id_diario,id_conta,descricao_conta,conta_formatada,valor,descricao_historico_padrao,deb_cred) VALUES (?,7,'CAIXA GERAL','1102.1.01.05.00.0.001',?,'TESTE','D')", id, debito)
+        ExecutarSql("INSERT INTO diario_det (id_diario,id_conta,descricao_conta,conta_formatada,valor,descricao_historico_padrao,deb_cred) VALUES (?,20,'FORNECIMENTO - RESIDENCIAL','6101.1.00.00.00.0.001',?,'TESTE','C')", id, credito)
         Return id
     End Function
 
@@ -198,9 +198,5 @@ Public Class LancamentosTests
         If rs.EOF OrElse IsDBNull(rs.Fields(0).Value) Then Return Nothing
         Return Convert.ToString(rs.Fields(0).Value, Globalization.CultureInfo.InvariantCulture)
     End Function
-
-    Private Shared Sub Executar(ByVal sql As String, ByVal ParamArray p() As Object)
-        Assert.True(classMySQL.ExecutarParametros(sql, False, p) >= 0, sql)
-    End Sub
 
 End Class

@@ -29,10 +29,6 @@ Public Class ManutencaoTests
         Return rs.Fields(0).Value
     End Function
 
-    Private Shared Sub Executar(ByVal sql As String, ByVal ParamArray p() As Object)
-        Assert.True(classMySQL.ExecutarParametros(sql, False, p) >= 0, sql)
-    End Sub
-
     Private Function Abrir(Of T As Form)(ByVal item As ToolStripItem) As T
         item.PerformClick()
         Dialogos.Esperar(100)
@@ -56,15 +52,15 @@ Public Class ManutencaoTests
     ''' <summary>Guarda uma cópia das tabelas (temporária, nesta conexão) para Restaurar no fim.</summary>
     Private Shared Sub Guardar(ByVal ParamArray tabelas() As String)
         For Each t In tabelas
-            Executar("CREATE TEMPORARY TABLE " & Copia(t) & " SELECT * FROM " & t)
+            ExecutarSql("CREATE TEMPORARY TABLE " & Copia(t) & " SELECT * FROM " & t)
         Next
     End Sub
 
     Private Shared Sub Restaurar(ByVal ParamArray tabelas() As String)
         For Each t In tabelas
-            Executar("TRUNCATE TABLE " & t) ' e o AUTO_INCREMENT volta ao de antes
-            Executar("INSERT INTO " & t & " SELECT * FROM " & Copia(t))
-            Executar("DROP TEMPORARY TABLE " & Copia(t))
+            ExecutarSql("TRUNCATE TABLE " & t) ' e o AUTO_INCREMENT volta ao de antes
+            ExecutarSql("INSERT INTO " & t & " SELECT * FROM " & Copia(t))
+            ExecutarSql("DROP TEMPORARY TABLE " & Copia(t))
         Next
     End Sub
 
@@ -93,7 +89,7 @@ Public Class ManutencaoTests
         Guardar(PC & "plano_contas")
         Try
             ' grau errado; conta diferente da conta_impressao; duas filhas de um pai que não existe
-            Executar("insert into " & PC & "plano_contas (id, conta, conta_impressao, descricao, grau, tipo) values " &
+            ExecutarSql("insert into " & PC & "plano_contas (id, conta, conta_impressao, descricao, grau, tipo) values " &
                      "(9501, '6105.1.00.00.00.0.091', '6105.1.00.00.00.0.091', 'TESTE GRAU', 6, 'A'), " &
                      "(9502, '6105.1.00.00.00.0.092', '6105.1.00.00.00.0.093', 'TESTE CONTA', 7, 'A'), " &
                      "(9503, '3101.1.00.00.00.0.001', '3101.1.00.00.00.0.001', 'TESTE SEM PAI 1', 7, 'A'), " &
@@ -114,8 +110,8 @@ Public Class ManutencaoTests
                           "Conta não cadastrada: ""3101.1"""}, File.ReadAllLines(novos(0)))
 
             ' Corrigir Flag BMP: bmp = 1 nas contas de grau 1 a 4 sem filhas de grau 1 a 4; bmp_fixo guarda o valor.
-            Executar("update " & PC & "plano_contas set bmp = 1 - bmp")
-            Executar("update " & PC & "plano_contas set bmp = 1, bmp_fixo = 1 where id = 7")
+            ExecutarSql("update " & PC & "plano_contas set bmp = 1 - bmp")
+            ExecutarSql("update " & PC & "plano_contas set bmp = 1, bmp_fixo = 1 where id = 7")
             frm.btCorrigir.PerformClick()
             Assert.Equal("6,7,14,19,22,27", CStr(Valor("select group_concat(id order by id) from " & PC & "plano_contas where bmp = 1")))
             Assert.Empty(Dialogos.Mensagens)
@@ -135,11 +131,11 @@ Public Class ManutencaoTests
     Public Sub Testes_DeParaLigaAsContasEGravaGruposEPlanoReferencialDoContabNss()
         Guardar(PC & "plano_contas", PC & "plano_contas_antigo", PC & "plano_contas_referencial")
         Try
-            Executar("INSERT INTO " & PC & "plano_contas_antigo (id, conta_formatada, descricao, grau, tipo) VALUES " &
+            ExecutarSql("INSERT INTO " & PC & "plano_contas_antigo (id, conta_formatada, descricao, grau, tipo) VALUES " &
                      "(9601, '615.05.1.1.01.00.001', 'TESTE DE-PARA ANTIGA', 7, 'A'), (9602, '615.05.1.1.01', 'TESTE DE-PARA GRAU 5', 5, 'S')")
-            Executar("INSERT INTO " & NSS & "ctb_plano_contas (CONTA, grupo_bp, grupo_dre, grupo_dva, grupo_dmpl, grupo_dfc, conta_receita_ecd, conta_receita_fcont) " &
+            ExecutarSql("INSERT INTO " & NSS & "ctb_plano_contas (CONTA, grupo_bp, grupo_dre, grupo_dva, grupo_dmpl, grupo_dfc, conta_receita_ecd, conta_receita_fcont) " &
                      "VALUES ('615.05.1.1.01.00.001', 'BP9', 'DRE9', 'DVA9', 'DMPL9', 'DFC9', '3.09', '3.19')")
-            Executar("INSERT INTO " & NSS & "ctb_cadastro_dc (id, nome, somatorio, tipo, calculo) VALUES " &
+            ExecutarSql("INSERT INTO " & NSS & "ctb_cadastro_dc (id, nome, somatorio, tipo, calculo) VALUES " &
                      "('9.1', 'TESTE DC SOMA', 'S', 'BP', '9.2'), ('9.2', 'TESTE DC CONTA', 'N', 'BP', NULL)")
             Dim frm = Abrir(Of frmTeste)(principal.TestesToolStripMenuItem)
             Assert.False(frm.Button4.Enabled)
@@ -178,8 +174,8 @@ Public Class ManutencaoTests
             Assert.Equal("9.1 TESTE DC SOMA S BP 9.2 177|9.2 TESTE DC CONTA N BP 177", CStr(Valor("SELECT GROUP_CONCAT(CONCAT_WS(' ', id, descricao, somatorio, tipo, calculo, id_empresa) ORDER BY id SEPARATOR '|') FROM " & PC & "plano_contas_referencial")))
         Finally
             Restaurar(PC & "plano_contas", PC & "plano_contas_antigo", PC & "plano_contas_referencial")
-            Executar("DELETE FROM " & NSS & "ctb_plano_contas WHERE CONTA='615.05.1.1.01.00.001'")
-            Executar("DELETE FROM " & NSS & "ctb_cadastro_dc WHERE id IN ('9.1', '9.2')")
+            ExecutarSql("DELETE FROM " & NSS & "ctb_plano_contas WHERE CONTA='615.05.1.1.01.00.001'")
+            ExecutarSql("DELETE FROM " & NSS & "ctb_cadastro_dc WHERE id IN ('9.1', '9.2')")
         End Try
     End Sub
 
@@ -190,25 +186,25 @@ Public Class ManutencaoTests
             Dim frm = Abrir(Of frmTeste)(principal.TestesToolStripMenuItem)
 
             ' Arruma partida: D com duas linhas, S com mais.
-            Executar("UPDATE diario SET partida='X'")
+            ExecutarSql("UPDATE diario SET partida='X'")
             frm.Button8.PerformClick()
             Assert.Equal("1 D|2 D|3 S|4 D", CStr(Valor("SELECT GROUP_CONCAT(CONCAT(id, ' ', partida) ORDER BY id SEPARATOR '|') FROM diario")))
 
             ' Máscara Conta: a conta só com dígitos volta formatada pela máscara da empresa.
-            Executar("UPDATE diario_det SET conta_formatada='110210105000001' WHERE id=1")
+            ExecutarSql("UPDATE diario_det SET conta_formatada='110210105000001' WHERE id=1")
             frm.Button9.PerformClick()
             Assert.Equal("CTBNET: FIM", Dialogos.UltimaMensagem)
             Assert.Equal("1102.1.01.05.00.0.001|6101.1.00.00.00.0.001", CStr(Valor("SELECT GROUP_CONCAT(conta_formatada ORDER BY id SEPARATOR '|') FROM diario_det WHERE id IN (1, 2)")))
 
             ' Reg/Soc: conta com lançamento R deixa de ser societária; com lançamento S, de ser regulatória.
-            Executar("INSERT INTO diario (id, data, tipo, partida, anomes) VALUES (9701, '2016-12-28', 'S', 'S', 201612)")
-            Executar("INSERT INTO diario_det (id_diario, id_conta, conta_formatada, valor, deb_cred) VALUES (9701, 28, '7101.1.00.00.00.0.001', 10, 'D')")
+            ExecutarSql("INSERT INTO diario (id, data, tipo, partida, anomes) VALUES (9701, '2016-12-28', 'S', 'S', 201612)")
+            ExecutarSql("INSERT INTO diario_det (id_diario, id_conta, conta_formatada, valor, deb_cred) VALUES (9701, 28, '7101.1.00.00.00.0.001', 10, 'D')")
             frm.Button10.PerformClick()
             Assert.Equal("7,10,15,20,23", CStr(Valor("SELECT GROUP_CONCAT(id ORDER BY id) FROM " & PC & "plano_contas WHERE societaria=0")))
             Assert.Equal("28", CStr(Valor("SELECT GROUP_CONCAT(id ORDER BY id) FROM " & PC & "plano_contas WHERE regulatoria=0")))
 
             ' Saldo Conta 2: a conta 806 (societário, 2016) recebe a soma das contas de dois dígitos que começam com 2.
-            Executar("INSERT INTO saldo_bmp (anomes, tipo, id_conta, conta_impressao, saldo_anterior, debito, credito, saldo_atual) VALUES " &
+            ExecutarSql("INSERT INTO saldo_bmp (anomes, tipo, id_conta, conta_impressao, saldo_anterior, debito, credito, saldo_atual) VALUES " &
                      "(201611, 'S', 9801, '21', 100, 10, 20, 90), (201611, 'S', 9802, '22', 50, 5, 0, 55), " &
                      "(201611, 'S', 9803, '2101', 1000, 1000, 1000, 1000), (201611, 'R', 9801, '21', 7, 7, 7, 7), " &
                      "(201611, 'S', 806, '2', 0, 0, 0, 0), (201610, 'S', 806, '2', 0, 0, 0, 0)")
@@ -231,21 +227,21 @@ Public Class ManutencaoTests
         Guardar("diario", "diario_det")
         Try
             For Each banco In {"ctb_solralix_velho", "ctb_syrivikbkp"}
-                Executar("CREATE DATABASE " & banco & " DEFAULT CHARACTER SET latin1")
-                Executar("CREATE TABLE " & banco & ".diario LIKE diario")
-                Executar("CREATE TABLE " & banco & ".diario_det LIKE diario_det")
+                ExecutarSql("CREATE DATABASE " & banco & " DEFAULT CHARACTER SET latin1")
+                ExecutarSql("CREATE TABLE " & banco & ".diario LIKE diario")
+                ExecutarSql("CREATE TABLE " & banco & ".diario_det LIKE diario_det")
             Next
-            Executar("INSERT INTO ctb_solralix_velho.diario (id, data, tipo, partida, anomes, descricao_lote, id_origem) VALUES " &
+            ExecutarSql("INSERT INTO ctb_solralix_velho.diario (id, data, tipo, partida, anomes, descricao_lote, id_origem) VALUES " &
                      "(1, '2016-01-20', 'R', 'D', 201601, 'LOTE VELHO', 0), (2, '2016-02-20', 'R', 'D', 201602, 'LOTE VELHO', 0)")
-            Executar("INSERT INTO ctb_solralix_velho.diario_det (id_diario, id_conta, conta_formatada, valor, deb_cred) VALUES " &
+            ExecutarSql("INSERT INTO ctb_solralix_velho.diario_det (id_diario, id_conta, conta_formatada, valor, deb_cred) VALUES " &
                      "(1, 7, '1102.1.01.05.00.0.001', 80, 'D'), (1, 20, '6101.1.00.00.00.0.001', 80, 'C'), (2, 7, '1102.1.01.05.00.0.001', 5, 'D')")
-            Executar("INSERT INTO ctb_syrivikbkp.diario (id, id_antigo, data, tipo, partida, anomes, id_origem) VALUES " &
+            ExecutarSql("INSERT INTO ctb_syrivikbkp.diario (id, id_antigo, data, tipo, partida, anomes, id_origem) VALUES " &
                      "(1, 555, '2015-03-10', 'R', 'D', 201503, 1), (2, 556, '2015-03-11', 'R', 'D', 201503, 0), (3, 557, '2014-12-31', 'R', 'D', 201412, 1)")
-            Executar("INSERT INTO ctb_syrivikbkp.diario_det (id_diario, id_conta, conta_formatada, id_conta_antigo, conta_formatada_antigo, valor, deb_cred) VALUES " &
+            ExecutarSql("INSERT INTO ctb_syrivikbkp.diario_det (id_diario, id_conta, conta_formatada, id_conta_antigo, conta_formatada_antigo, valor, deb_cred) VALUES " &
                      "(1, 10, '1102.1.01.05.01.1.001', 77, '110.01.1.1.02.00.001', 60, 'D'), (1, 7, '1102.1.01.05.00.0.001', 78, '110.01.1.1.01.00.001', 60, 'C'), " &
                      "(2, 7, '1102.1.01.05.00.0.001', NULL, NULL, 1, 'D'), (3, 7, '1102.1.01.05.00.0.001', NULL, NULL, 2, 'D')")
             ' Um lançamento de 01/2016 da empresa, que SolraLix apaga antes de copiar.
-            Executar("INSERT INTO diario (id, data, tipo, partida, anomes) VALUES (9901, '2016-01-05', 'R', 'D', 201601)")
+            ExecutarSql("INSERT INTO diario (id, data, tipo, partida, anomes) VALUES (9901, '2016-01-05', 'R', 'D', 201601)")
             Dim frm = Abrir(Of frmTeste)(principal.TestesToolStripMenuItem)
 
             frm.Button15.PerformClick()
@@ -262,8 +258,8 @@ Public Class ManutencaoTests
             Assert.Equal("555 2015-03-10 1", CStr(Valor("SELECT CONCAT_WS(' ', id_antigo, data, id_origem) FROM diario WHERE id=?", id)))
             Assert.Equal("10 77 110.01.1.1.02.00.001 D 60.00|7 78 110.01.1.1.01.00.001 C 60.00", CStr(Valor("SELECT GROUP_CONCAT(CONCAT_WS(' ', id_conta, id_conta_antigo, conta_formatada_antigo, deb_cred, valor) ORDER BY id SEPARATOR '|') FROM diario_det WHERE id_diario=?", id)))
         Finally
-            Executar("DROP DATABASE IF EXISTS ctb_solralix_velho")
-            Executar("DROP DATABASE IF EXISTS ctb_syrivikbkp")
+            ExecutarSql("DROP DATABASE IF EXISTS ctb_solralix_velho")
+            ExecutarSql("DROP DATABASE IF EXISTS ctb_syrivikbkp")
             Restaurar("diario", "diario_det")
         End Try
     End Sub
@@ -285,17 +281,17 @@ Public Class ManutencaoTests
     Public Sub BalanceteV2_MontaAsTabelasBmpDoMesAbertoEImprime()
         ' As tabelas do v2 (schema-optional-balancete-v2.sql) fazem a checagem de versão da entrada
         ' recusar a empresa: são criadas depois da entrada e apagadas no fim.
-        Executar("CREATE TABLE bmp_r (anomes INT, id_conta INT, conta_formatada VARCHAR(30), conta_impressao VARCHAR(30), " &
+        ExecutarSql("CREATE TABLE bmp_r (anomes INT, id_conta INT, conta_formatada VARCHAR(30), conta_impressao VARCHAR(30), " &
                  "descricao_conta VARCHAR(255), grau TINYINT, tipo_conta CHAR(1), saldo_anterior DECIMAL(15,2), " &
                  "debito DECIMAL(15,2), credito DECIMAL(15,2), saldo_atual DECIMAL(15,2))")
         Try
             For Each t In {"bmp_s", "bmp_f", "bmp_2"}
-                Executar("CREATE TABLE " & t & " LIKE bmp_r")
+                ExecutarSql("CREATE TABLE " & t & " LIKE bmp_r")
             Next
             Assert.Equal(2, principal.GetDatabaseVersion()) ' a checagem continua valendo
             ' Saldos regulatórios de 11/2016: o da caixa vira saldo anterior; o da conta de lucro, sem
             ' lançamento em 12/2016, entra só pelo saldo.
-            Executar("INSERT INTO saldo (id_conta, conta_formatada, conta_impressao, anomes, tipo, saldo_atual) VALUES " &
+            ExecutarSql("INSERT INTO saldo (id_conta, conta_formatada, conta_impressao, anomes, tipo, saldo_atual) VALUES " &
                      "(7, '1102.1.01.05.00.0.001', '1102.1.01.05.00.0.001', 201611, 'R', 100), " &
                      "(28, '7101.1.00.00.00.0.001', '7101.1.00.00.00.0.001', 201611, 'R', -100)")
             Dim frm = Abrir(Of frmBalancete)(principal.BalanceteV2ToolStripMenuItem)
@@ -336,8 +332,8 @@ Public Class ManutencaoTests
             Assert.Null(Imprimir(frm))
             Assert.EndsWith("Sem registros para imprimir!", Dialogos.UltimaMensagem)
         Finally
-            Executar("DROP TABLE IF EXISTS bmp_r, bmp_s, bmp_f, bmp_2")
-            Executar("DELETE FROM saldo WHERE anomes=201611")
+            ExecutarSql("DROP TABLE IF EXISTS bmp_r, bmp_s, bmp_f, bmp_2")
+            ExecutarSql("DELETE FROM saldo WHERE anomes=201611")
         End Try
     End Sub
 

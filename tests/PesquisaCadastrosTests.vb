@@ -32,17 +32,6 @@ Public Class PesquisaCadastrosTests
         classMySQL.Executar("delete from " & pc & "plano_contas_antigo where descricao like 'Teste pesquisa%'")
     End Sub
 
-    Private Function AbrirPeloMenu(Of T As Form)(ByVal item As ToolStripItem) As T
-        item.PerformClick()
-        Dim frm = Programa.Aberto(Of T)()
-        Assert.NotNull(frm)
-        Return frm
-    End Function
-
-    Private Shared Function Controle(Of T As Control)(ByVal frm As Form, ByVal nome As String) As T
-        Return CType(frm.Controls.Find(nome, True).Single(), T)
-    End Function
-
     ''' <summary>Na janela de pesquisa aberta: digita o filtro, confere que sobra uma linha e a escolhe.</summary>
     Private Sub Escolher(ByVal filtro As String)
         Dim pesquisa = Programa.Aberto(Of Apoio.UI.frmPesquisaSimples)()

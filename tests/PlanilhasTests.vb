@@ -62,10 +62,6 @@ Public Class PlanilhasTests
         Return If(IsDBNull(rs.Fields(0).Value), Nothing, rs.Fields(0).Value)
     End Function
 
-    Private Shared Sub Executar(ByVal sql As String, ByVal ParamArray p() As Object)
-        Assert.True(classMySQL.ExecutarParametros(sql, False, p) >= 0, sql)
-    End Sub
-
     ''' <summary>Abre o formulário pelo item de menu (ou botão) e o devolve.</summary>
     Private Function Abrir(Of T As Form)(ByVal item As ToolStripItem) As T
         item.PerformClick()
@@ -128,11 +124,11 @@ Public Class PlanilhasTests
         Dim sqlSaldo = "insert into saldo_bmp (anomes, tipo, id_conta, conta_formatada, conta_impressao, descricao_conta, grau, saldo_anterior, debito, credito, saldo_atual, imprimir) values (?, ?, ?, ?, ?, ?, 7, ?, ?, ?, ?, 0)"
         Try
             For Each tipo In {"R", "S", "F"}
-                Executar(sqlSaldo, 201501, tipo, 7, "1102.1.01.05.00.0.001", "1102.1.01.05.00.0.001", "CAIXA GERAL", 100, 50, 20, 130)
-                Executar(sqlSaldo, 201501, tipo, 15, "2101.1.00.00.00.0.001", "2101.1.00.00.00.0.001", "FORNECEDORES DE MATERIAIS", -100, 20, 50, -130)
+                ExecutarSql(sqlSaldo, 201501, tipo, 7, "1102.1.01.05.00.0.001", "1102.1.01.05.00.0.001", "CAIXA GERAL", 100, 50, 20, 130)
+                ExecutarSql(sqlSaldo, 201501, tipo, 15, "2101.1.00.00.00.0.001", "2101.1.00.00.00.0.001", "FORNECEDORES DE MATERIAIS", -100, 20, 50, -130)
             Next
-            Executar(sqlSaldo, 201502, "R", 7, "1102.1.01.05.00.0.001", "1102.1.01.05.00.0.001", "CAIXA GERAL", 130, 10, 5, 135)
-            Executar(sqlSaldo, 201502, "R", 15, "2101.1.00.00.00.0.001", "2101.1.00.00.00.0.001", "FORNECEDORES DE MATERIAIS", -130, 5, 10, -135)
+            ExecutarSql(sqlSaldo, 201502, "R", 7, "1102.1.01.05.00.0.001", "1102.1.01.05.00.0.001", "CAIXA GERAL", 130, 10, 5, 135)
+            ExecutarSql(sqlSaldo, 201502, "R", 15, "2101.1.00.00.00.0.001", "2101.1.00.00.00.0.001", "FORNECEDORES DE MATERIAIS", -130, 5, 10, -135)
 
             Dim frm = Abrir(Of frmRelBalancete)(principal.MenuRelatoriosBmp)
             frm.dtpMesAno.Value = #1/1/2015#
@@ -172,9 +168,9 @@ Public Class PlanilhasTests
             Assert.Equal("2101.1.00.00.00.0.001 -130 -130 -130", String.Join(" ", {"A6", "C6", "D6", "E6"}.Select(Function(c) saldos.Cells(c).Value)))
             Assert.EndsWith("_SALDOSRFS_.xlsx exportado com sucesso.", Dialogos.UltimaMensagem)
         Finally
-            Executar("delete from saldo_bmp where anomes in (201501, 201502)")
-            Executar("delete from tmp_saldo_bmp where anomes=201501")
-            Executar("delete from tmp_bmp_saldo where anomes=201501")
+            ExecutarSql("delete from saldo_bmp where anomes in (201501, 201502)")
+            ExecutarSql("delete from tmp_saldo_bmp where anomes=201501")
+            ExecutarSql("delete from tmp_bmp_saldo where anomes=201501")
         End Try
     End Sub
 
@@ -186,7 +182,7 @@ Public Class PlanilhasTests
         Assert.True(principal.MenuManutencao.Visible)
         Dim pc = PlanilhasTests.PC
         ' Uma conta do plano antigo, para o De-Para ficar disponível.
-        Executar("insert into `" & pc & "`.plano_contas_antigo (conta_formatada, descricao, grau, tipo, ativo) values ('110.01.1.1.01.00.001', 'CAIXA ANTIGO', 7, 'A', 1)")
+        ExecutarSql("insert into `" & pc & "`.plano_contas_antigo (conta_formatada, descricao, grau, tipo, ativo) values ('110.01.1.1.01.00.001', 'CAIXA ANTIGO', 7, 'A', 1)")
         Dim referencial = Planilha("referencial.xls", New Object(,) {
             {"PLN.1", "ATIVO PLANILHA", "OBS 1", Nothing, Nothing, "BP"},
             {"PLN.2", "RESULTADO PLANILHA", "OBS 2", Nothing, Nothing, "DRE"}})
@@ -248,12 +244,12 @@ Public Class PlanilhasTests
                          CStr(Valor("select group_concat(concat_ws(' ', conta_impressao, id_conta_debito, id_conta_credito) order by descricao_transferencia separator '|') from `" & pc & "`.transferencia_atividade")))
             Assert.Equal("22 6105.1 6X05.1", CStr(Valor("select concat_ws(' ', id_conta_adm, conta_adm, conta_lancto) from `" & pc & "`.transferencia_atv_soma")))
         Finally
-            Executar("delete from `" & pc & "`.plano_contas_referencial where id_string like 'PLN.%'")
-            Executar("update `" & pc & "`.plano_contas set id_pc_antigo=null where id=7")
-            Executar("delete from `" & pc & "`.plano_contas where conta in ('1102.1.01.05.00.0.009', '2101.1.00.00.00.0.009', '6101.1.00.00.00.0.009')")
-            Executar("delete from `" & pc & "`.plano_contas_antigo where conta_formatada like '110.01.1.1.01.00.00_'")
-            Executar("delete from `" & pc & "`.transferencia_atividade")
-            Executar("delete from `" & pc & "`.transferencia_atv_soma")
+            ExecutarSql("delete from `" & pc & "`.plano_contas_referencial where id_string like 'PLN.%'")
+            ExecutarSql("update `" & pc & "`.plano_contas set id_pc_antigo=null where id=7")
+            ExecutarSql("delete from `" & pc & "`.plano_contas where conta in ('1102.1.01.05.00.0.009', '2101.1.00.00.00.0.009', '6101.1.00.00.00.0.009')")
+            ExecutarSql("delete from `" & pc & "`.plano_contas_antigo where conta_formatada like '110.01.1.1.01.00.00_'")
+            ExecutarSql("delete from `" & pc & "`.transferencia_atividade")
+            ExecutarSql("delete from `" & pc & "`.transferencia_atv_soma")
         End Try
     End Sub
 
@@ -263,7 +259,7 @@ Public Class PlanilhasTests
     Public Sub ImportacaoContab_SaldoDePlanilhaEFiscal2()
         Dim principal = Programa.Entrar("nss", CTB.NET.modLocal.senha_nss)
         Dim pc = PlanilhasTests.PC
-        Executar("insert into `" & pc & "`.plano_contas_antigo (conta_formatada, descricao, grau, tipo, ativo, id_plano_contas) values ('110.01.1.1.01.00.015', 'FORNECEDORES ANTIGO', 7, 'A', 1, 15)")
+        ExecutarSql("insert into `" & pc & "`.plano_contas_antigo (conta_formatada, descricao, grau, tipo, ativo, id_plano_contas) values ('110.01.1.1.01.00.015', 'FORNECEDORES ANTIGO', 7, 'A', 1, 15)")
         Dim saldo = Planilha("saldo.xlsx", New Object(,) {
             {"Conta", "Descrição", "Saldo Anterior", "Débito", "Crédito", "Saldo Atual"},
             {"1102.1.01.05.00.0.001", "CAIXA GERAL", 100, 50, 20.5, 129.5},
@@ -287,7 +283,7 @@ Public Class PlanilhasTests
             frm.cmbTipo.SelectedIndex = 0
 
             ' Sem planilha escolhida: nada muda.
-            Executar("insert into saldo (id_conta, anomes, tipo, saldo_atual) values (10, 201501, 'R', 1)")
+            ExecutarSql("insert into saldo (id_conta, anomes, tipo, saldo_atual) values (10, 201501, 'R', 1)")
             Dialogos.Responder(Nothing)
             frm.btImportar.PerformClick()
             Assert.Equal(1L, CLng(Valor("select count(*) from saldo where anomes=201501 and tipo='R'")))
@@ -313,10 +309,10 @@ Public Class PlanilhasTests
             Assert.Equal("6105.1.00.00.00.0.002 40.00", CStr(Valor("select concat(conta_impressao, ' ', saldo_atual) from saldo where anomes=201501 and tipo='2'")))
             Assert.Equal("6105.1 2|6105.1.00.00.00.0.002 7", CStr(Valor("select group_concat(concat(conta_impressao, ' ', grau) order by conta_impressao separator '|') from saldo_bmp where anomes=201501 and tipo='2'")))
         Finally
-            Executar("delete from saldo where anomes=201501")
-            Executar("delete from saldo_bmp where anomes=201501")
-            Executar("delete from `" & pc & "`.plano_contas where conta_impressao='6105.1.00.00.00.0.002'")
-            Executar("delete from `" & pc & "`.plano_contas_antigo where conta_formatada='110.01.1.1.01.00.015'")
+            ExecutarSql("delete from saldo where anomes=201501")
+            ExecutarSql("delete from saldo_bmp where anomes=201501")
+            ExecutarSql("delete from `" & pc & "`.plano_contas where conta_impressao='6105.1.00.00.00.0.002'")
+            ExecutarSql("delete from `" & pc & "`.plano_contas_antigo where conta_formatada='110.01.1.1.01.00.015'")
         End Try
     End Sub
 
@@ -367,10 +363,10 @@ Public Class PlanilhasTests
             Assert.Equal("1 2014-03-10 S", CStr(Valor("select concat_ws(' ', count(*), min(data_lcto), min(forma_lcto)) from `" & nss & "`.ctb_diario_header")))
             Assert.Equal("110.01.1.1.01.00.001 75.00 D|310.01.1.1.01.00.001 75.00 C", CStr(Valor("select group_concat(concat_ws(' ', nr_conta, valor, tipo_lcto) order by nr_conta separator '|') from `" & nss & "`.ctb_diario_details")))
         Finally
-            Executar("delete from `" & nss & "`.ctb_diario_details")
-            Executar("delete from `" & nss & "`.ctb_diario_header")
-            Executar("delete from `" & nss & "`.ctb_saldos_societario")
-            Executar("delete from `" & nss & "`.ctb_plano_contas")
+            ExecutarSql("delete from `" & nss & "`.ctb_diario_details")
+            ExecutarSql("delete from `" & nss & "`.ctb_diario_header")
+            ExecutarSql("delete from `" & nss & "`.ctb_saldos_societario")
+            ExecutarSql("delete from `" & nss & "`.ctb_plano_contas")
         End Try
     End Sub
 
@@ -413,10 +409,10 @@ Public Class PlanilhasTests
             Assert.Equal("S", CStr(Valor("select partida from diario where id=?", id2)))
             Assert.Equal(3L, CLng(Valor("select count(*) from diario_det where id_diario=?", id2)))
         Finally
-            Executar("truncate tmp_diario")
-            Executar("truncate tmp_diario_det")
-            Executar("delete from diario where id in (select id_diario from diario_det where descricao_historico_padrao like 'PLANILHA TESTE %')")
-            Executar("delete from diario_det where descricao_historico_padrao like 'PLANILHA TESTE %'")
+            ExecutarSql("truncate tmp_diario")
+            ExecutarSql("truncate tmp_diario_det")
+            ExecutarSql("delete from diario where id in (select id_diario from diario_det where descricao_historico_padrao like 'PLANILHA TESTE %')")
+            ExecutarSql("delete from diario_det where descricao_historico_padrao like 'PLANILHA TESTE %'")
         End Try
     End Sub
 
@@ -450,8 +446,8 @@ Public Class PlanilhasTests
             Assert.False(frm.btImportar.Enabled)
             Assert.Equal(4L, CLng(Valor("select count(*) from tmp_diario_det")))
         Finally
-            Executar("truncate tmp_diario")
-            Executar("truncate tmp_diario_det")
+            ExecutarSql("truncate tmp_diario")
+            ExecutarSql("truncate tmp_diario_det")
         End Try
     End Sub
 

@@ -199,13 +199,6 @@ Public Class PosicaoMensalTests
 
     ' ---- apoio ----
 
-    Private Function AbrirPeloMenu(Of T As Form)(ByVal item As ToolStripMenuItem) As T
-        item.PerformClick()
-        Dim frm = Programa.Aberto(Of T)()
-        Assert.NotNull(frm)
-        Return frm
-    End Function
-
     ' Abre o mês pela Manutenção da Posição Mensal, como o usuário.
     Private Sub AbrirMes(ByVal mes As Date)
         Dim frm = AbrirPeloMenu(Of frmManutencaoPosicaoMensal)(principal.ManutençãoDaPosiçãoMensalToolStripMenuItem)

@@ -79,6 +79,11 @@ Public Module Programa
         Return frm
     End Function
 
+    ''' <summary>O controle de nome dado no formulário (para os de Apoio.UI, que os testes não enxergam pelo nome).</summary>
+    Public Function Controle(Of T As Control)(ByVal frm As Form, ByVal nome As String) As T
+        Return CType(frm.Controls.Find(nome, True).Single(), T)
+    End Function
+
     ''' <summary>O primeiro campo da primeira linha da consulta, como texto invariante ("" se não há).</summary>
     Public Function ValorSql(ByVal sql As String) As String
         Dim rs As New ADODB.Recordset
@@ -87,9 +92,9 @@ Public Module Programa
         Return Convert.ToString(rs.Fields(0).Value, Globalization.CultureInfo.InvariantCulture)
     End Function
 
-    ''' <summary>Executa um comando de preparação ou limpeza do teste.</summary>
-    Public Sub ExecutarSql(ByVal sql As String)
-        Xunit.Assert.True(Modulos.classMySQL.Executar(sql, True, False), sql)
+    ''' <summary>Executa um comando de preparação ou limpeza do teste (valores nos ? do comando).</summary>
+    Public Sub ExecutarSql(ByVal sql As String, ByVal ParamArray valores() As Object)
+        Xunit.Assert.True(Modulos.classMySQL.ExecutarParametros(sql, False, valores) >= 0, sql)
     End Sub
 
 End Module
