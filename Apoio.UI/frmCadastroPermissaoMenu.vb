@@ -116,7 +116,7 @@ Public Class frmCadastroPermissaoMenu
             If classMySQL.ExecutarParametros("update `selteza`.permissao_menu set descricao=? where id=?", True, txtDescricao.Text, intId) < 0 Then Exit Sub
         Else
             If classMySQL.ExecutarParametros("insert into `selteza`.permissao_menu (descricao) values (?)", True, txtDescricao.Text) < 0 Then Exit Sub
-            intId = classMySQL.ConsultarParametros("select last_insert_id()", True).Fields(0).Value
+            intId = classPrincipal.GetLastInsertID("`selteza`.permissao_menu")
             txtCodigoPrincipal.Text = Format(intId, "00000")
             txtCodigo.Text = txtCodigoPrincipal.Text
         End If

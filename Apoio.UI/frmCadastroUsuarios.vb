@@ -125,7 +125,7 @@ Public Class frmCadastroUsuarios
         Else
             If classMySQL.ExecutarParametros("insert into `nss`.usuarios (nome, login, senha, perfil_menus) values (?, ?, ?, ?)", True,
                                              txtNome.Text, txtLogin.Text, txtSenha.Text, intPerfil) < 0 Then Exit Sub
-            intId = classMySQL.ConsultarParametros("select last_insert_id()", True).Fields(0).Value
+            intId = classPrincipal.GetLastInsertID("`nss`.usuarios")
             txtCodigoPrincipal.Text = Format(intId, "00000")
             txtCodigo.Text = txtCodigoPrincipal.Text
         End If

@@ -115,6 +115,7 @@ Public Module classMySQL
         Try
             Dim objAfetados As Object = 0
             MontarComando(Conexao(), strSQL, valores).Execute(objAfetados)
+            GuardarUltimoId(strSQL)
             Return CDbl(objAfetados)
         Catch ex As Exception
             TratarErro(ex, strSQL, True, blnMostrarErro)

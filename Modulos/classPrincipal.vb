@@ -171,7 +171,7 @@ Public Module classPrincipal
     End Function
 
     ''' <summary>
-    ''' O id AUTO_INCREMENT do último INSERT feito por Executar nesta conexão na tabela (escrita
+    ''' O id AUTO_INCREMENT do último INSERT feito por Executar (ou ExecutarParametros) nesta conexão na tabela (escrita
     ''' como no INSERT: "diario", "`ctb`.plano_contas"); sem ele, o MAX(id) da tabela.
     ''' </summary>
     Public Function GetLastInsertID(ByVal strTabela As String) As Double

@@ -7,7 +7,7 @@
 #
 # Variáveis: CTB_DB_DIR (pasta, padrão /tmp/ctbnet-mariadb), CTB_DB_PORT (padrão 3307),
 # CTB_DB_PASS (senha do root, padrão vazia; vale para a pasta criada com ela).
-# Escuta só em 127.0.0.1; root@127.0.0.1 entra por TCP.
+# Escuta só em 127.0.0.1; root@127.0.0.1 entra por TCP. O MariaDB é instalado por ctb.sh.
 set -euo pipefail
 
 PASTA_DB="$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)"
@@ -27,13 +27,6 @@ cliente() {
 
 rodando() {
   [ -f "$PIDFILE" ] && kill -0 "$(cat "$PIDFILE")" 2>/dev/null
-}
-
-instalar() {
-  command -v mariadbd >/dev/null && command -v mariadb >/dev/null && return 0
-  echo "Instalando mariadb-server..."
-  apt-get update -qq
-  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mariadb-server mariadb-client >/dev/null
 }
 
 inicializar() {
@@ -96,7 +89,6 @@ carregar() {
 
 case "${1:-}" in
   start)
-    instalar
     if ! rodando; then
       [ -d "$DADOS/mysql" ] || inicializar
       iniciar_servidor

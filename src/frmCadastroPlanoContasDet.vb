@@ -123,7 +123,7 @@ Public Class frmCadastroPlanoContasDet
 
         If txtCodigoPrincipal.Text.Length = 0 Then
             ' O id gerado, para o próximo Salvar alterar a mesma conta.
-            txtCodigoPrincipal.Text = Format(classMySQL.ConsultarParametros("select last_insert_id()", True).Fields(0).Value, "00000")
+            txtCodigoPrincipal.Text = Format(classPrincipal.GetLastInsertID(Tabela()), "00000")
             txtCodigo.Text = txtCodigoPrincipal.Text
         End If
         MsgBox("Registro salvo com sucesso.", MsgBoxStyle.Information, "Salvo.")

@@ -132,7 +132,7 @@ Public Class frmImportacaoPlanilhaLancto
                     lngTotalErro += 1
                     Continue For
                 End If
-                dblIDDiario = UltimoId()
+                dblIDDiario = classPrincipal.GetLastInsertID("tmp_diario")
                 dicLancto.Add(lngNumero, dblIDDiario)
             End If
 
@@ -219,7 +219,7 @@ Public Class frmImportacaoPlanilhaLancto
                 blnErro = True
                 Exit Do
             End If
-            Dim dblIDDiario As Double = UltimoId()
+            Dim dblIDDiario As Double = classPrincipal.GetLastInsertID("diario")
             If classMySQL.ExecutarParametros("insert into diario_det (id_diario, id_conta, descricao_conta, conta_formatada, valor, id_historico_padrao, descricao_historico_padrao, deb_cred) " & _
                                              "select ?, t.id_conta, t.descricao_conta, pc.conta, t.valor, 0, t.descricao_historico_padrao, t.deb_cred " & _
                                              "from tmp_diario_det t, `" & strBD_PlanoContas & "`.plano_contas pc where pc.id=t.id_conta and t.id_diario=? order by t.id", True, _
@@ -244,12 +244,5 @@ Public Class frmImportacaoPlanilhaLancto
             MsgBox("Importação finalizada." & vbCrLf & vbCrLf & "Lançamentos importados: " & lngImportados, MsgBoxStyle.Information, "Fim")
         End If
     End Sub
-
-    ''' <summary>O id gerado pelo último INSERT desta conexão.</summary>
-    Private Function UltimoId() As Double
-        Dim rs As ADODB.Recordset = classMySQL.ConsultarParametros("select last_insert_id()", True)
-        If rs Is Nothing OrElse rs.EOF Then Return 0
-        Return CDbl(rs.Fields(0).Value)
-    End Function
 
 End Class

@@ -340,7 +340,7 @@ Public Class frmLanctoDuplo
         classMySQL.Executar("START TRANSACTION", True, True, 0)
         If id = 0 Then
             blnOk = classMySQL.ExecutarParametros("insert into diario set partida='D'," & campos, True, valores.ToArray()) = 1
-            If blnOk Then id = UltimoId()
+            If blnOk Then id = GetLastInsertID("diario")
         Else
             SalvarAuditoriaSimples("diario", CInt(id), "O", "")
             valores.Add(id)
@@ -390,7 +390,7 @@ Public Class frmLanctoDuplo
             IIf(strCodigoHistorico.Length > 0, Val(strCodigoHistorico), Nothing), strHistorico, strDebCred}
         If idDet = 0 Then
             If classMySQL.ExecutarParametros("insert into diario_det set " & campos, True, valores.ToArray()) <> 1 Then Return 0
-            idDet = UltimoId()
+            idDet = GetLastInsertID("diario_det")
             SalvarAuditoriaSimples("diario_det", CInt(idDet), "I", "")
         Else
             SalvarAuditoriaSimples("diario_det", CInt(idDet), "O", "id_diario")
@@ -401,12 +401,6 @@ Public Class frmLanctoDuplo
         Return idDet
     End Function
 
-    ' O id gerado pelo último INSERT desta conexão.
-    Private Function UltimoId() As Double
-        Dim Rs As ADODB.Recordset = classMySQL.ConsultarParametros("select last_insert_id()", True)
-        If Rs Is Nothing OrElse Rs.EOF Then Return 0
-        Return CDbl(Rs.Fields(0).Value)
-    End Function
 
     Private Sub btExcluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btExcluir.Click
         If Me.txtCodigoPrincipal.Text.Length = 0 Then Exit Sub

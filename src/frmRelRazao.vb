@@ -46,14 +46,6 @@ Public Class frmRelRazao
         Imprimir()
     End Sub
 
-    ' Os dígitos digitados na conta, sem a máscara.
-    Private Function DigitosConta(ByVal txt As MaskedTextBox) As String
-        txt.TextMaskFormat = MaskFormat.ExcludePromptAndLiterals
-        Dim strConta As String = New String(txt.Text.Where(Function(c) Char.IsDigit(c)).ToArray())
-        txt.TextMaskFormat = MaskFormat.IncludeLiterals
-        Return strConta
-    End Function
-
     Private Class ContaRazao
         Public Descricao As String
         Public SaldoAnterior As Decimal
@@ -80,8 +72,8 @@ Public Class frmRelRazao
         End If
 
         ' Intervalo de contas pelos dígitos: da conta inicial em diante, até as contas que começam pela final.
-        Dim strContaInicial As String = DigitosConta(txtContaInicial)
-        Dim strContaFinal As String = DigitosConta(txtContaFinal)
+        Dim strContaInicial As String = classPrincipal.GetNumericFromString(txtContaInicial.Text)
+        Dim strContaFinal As String = classPrincipal.GetNumericFromString(txtContaFinal.Text)
         Dim strFiltroConta As String = ""
         Dim filtroConta As New List(Of Object)
         If strContaInicial.Length > 0 Then

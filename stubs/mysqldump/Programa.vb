@@ -1,11 +1,15 @@
-' Substituto do mysqldump.exe (o cliente de back-up do MySQL para Windows) que o CTB.NET roda da
-' pasta do programa (back-up diário e frmMySqlBackUp): entrega os mesmos argumentos ao cliente do
-' MariaDB instalado (mariadb-dump) e devolve o código de saída dele. Como o mysqldump.exe no Windows,
-' aceita o caminho de --result-file com "\"; e "-p" sem nada ("-p""" com a senha vazia) vale como
-' senha vazia, em vez de pedir a senha no terminal.
+' Substituto do mysqldump.exe e do mysql.exe (os clientes de back-up e de linha de comando do
+' MySQL para Windows) que o CTB.NET roda da pasta do programa (back-up diário, frmMySqlBackUp e
+' frmMySqlRestore). Este código gera os dois executáveis (stubs/mysqldump e stubs/mysql): cada um
+' entrega os mesmos argumentos, a entrada padrão e o ambiente (MYSQL_PWD) ao cliente do MariaDB
+' instalado (mariadb-dump ou mariadb) e devolve o código de saída dele. Como o mysqldump.exe no
+' Windows, aceita o caminho de --result-file com "\"; e "-p" sem nada ("-p""" com a senha vazia)
+' vale como senha vazia, em vez de pedir a senha no terminal.
 Module Programa
 
     Function Main(ByVal args As String()) As Integer
+        Dim strNome As String = Reflection.Assembly.GetEntryAssembly().GetName().Name
+        Dim strCliente As String = If(strNome = "mysqldump", "mariadb-dump", "mariadb")
         Dim strArgumentos As String = ""
         For Each strArg As String In args
             If strArg.StartsWith("--result-file=") Then strArg = strArg.Replace("\", IO.Path.DirectorySeparatorChar)
@@ -13,12 +17,13 @@ Module Programa
             strArgumentos &= " " & Aspas(strArg)
         Next
         Try
-            Using proc As Process = Process.Start(New ProcessStartInfo("mariadb-dump", strArgumentos) With {.UseShellExecute = False})
+            ' sem redirecionar, o cliente herda a entrada e a saída deste processo
+            Using proc As Process = Process.Start(New ProcessStartInfo(strCliente, strArgumentos) With {.UseShellExecute = False})
                 proc.WaitForExit()
                 Return proc.ExitCode
             End Using
         Catch ex As Exception
-            Console.Error.WriteLine("mysqldump: " & ex.Message)
+            Console.Error.WriteLine(strNome & ": " & ex.Message)
             Return 2
         End Try
     End Function
