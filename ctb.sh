@@ -75,10 +75,13 @@ PY
         trap 'bash "$ROOT/db/mariadb.sh" stop' EXIT
         # o perfil de conexão ativo, como frmMySqlConfig o grava, apontado para o MariaDB privado
         csharp -e 'var k = @"HKEY_CURRENT_USER\Software\Fabrikam Labs\CTB.NET"; Microsoft.Win32.Registry.SetValue(k, "MySqlHostName", "127.0.0.1"); Microsoft.Win32.Registry.SetValue(k, "MySqlUserName", "root"); Microsoft.Win32.Registry.SetValue(k, "MySqlPassWord", ""); Microsoft.Win32.Registry.SetValue(k, "MySqlPort", "'"$CTB_DB_PORT"'");'
+        # Depois de uma atualização o programa se reinicia (outro processo mono): o banco e o Xvfb
+        # ficam até o último terminar.
+        programa='mono src/bin/Debug/net48/CTBNET.exe; while pgrep -f "^[^ ]*mono [^ ]*CTBNET[.]exe" >/dev/null; do sleep 1; done'
         if [ -z "${DISPLAY:-}" ]; then
-            xvfb-run -a -s "-screen 0 1280x1024x24" mono src/bin/Debug/net48/CTBNET.exe
+            xvfb-run -a -s "-screen 0 1280x1024x24" bash -c "$programa"
         else
-            mono src/bin/Debug/net48/CTBNET.exe
+            bash -c "$programa"
         fi ;;
     *) echo "uso: bash ctb.sh test|start" >&2; exit 2 ;;
 esac

@@ -153,10 +153,9 @@ Public Module classMySQL
         Return b.ConnectionString
     End Function
 
-    ' Sem host definido (frmLogin não o preencheu), usa o perfil ativo do registro, com os
-    ' padrões de frmMySqlConfig.
+    ' Cada conexão nova usa o perfil ativo como está no registro (o usuário pode tê-lo trocado
+    ' no login), com os padrões de frmMySqlConfig.
     Private Sub CarregarPerfil()
-        If Trim(mySqlHostName) <> "" Then Exit Sub
         mySqlHostName = LerRegistro("MySqlHostName", "127.0.0.1")
         mySqlUserName = LerRegistro("MySqlUserName", "root")
         mySqlPassWord = Crypt(LerRegistro("MySqlPassWord", ""))

@@ -84,6 +84,10 @@ CREATE TABLE IF NOT EXISTS `diario_det` (
   PRIMARY KEY (`id`)
 );
 
+-- O código apaga só o cabeçalho do lançamento: as linhas vão com ele.
+CREATE TRIGGER IF NOT EXISTS `diario_apaga_det` AFTER DELETE ON `diario`
+  FOR EACH ROW DELETE FROM `diario_det` WHERE `id_diario` = OLD.`id`;
+
 CREATE TABLE IF NOT EXISTS `lote` (
   `id`                INT NOT NULL AUTO_INCREMENT,
   `id_string`         VARCHAR(20),

@@ -141,16 +141,16 @@ CREATE TABLE IF NOT EXISTS `ctb`.`plano_contas_antigo` (
 -- id é um código digitado ('1.1.00.0'). Sem chave: a importação grava linhas
 -- sem id e o mesmo id se repete por id_empresa.
 CREATE TABLE IF NOT EXISTS `ctb`.`plano_contas_referencial` (
-  `id`                VARCHAR(100),
+  `id`                VARCHAR(100) NOT NULL, -- o código do grupo
   `id_empresa`        INT NOT NULL DEFAULT 0,
-  `id_string`         VARCHAR(100),
   `descricao`         VARCHAR(255),
   `observacao`        VARCHAR(255),
-  `somatorio`         CHAR(1),           -- S/N
+  `somatorio`         CHAR(1) DEFAULT 'N', -- S/N (a importação da planilha não o grava)
   `tipo`              VARCHAR(10),       -- BP, DRE, DMPL, DFC, DVA
   `calculo`           VARCHAR(255),      -- lista de ids separados por vírgula
   `id_usuario`        INT,
-  `data_hora_usuario` DATETIME
+  `data_hora_usuario` DATETIME,
+  PRIMARY KEY (`id`, `id_empresa`)
 );
 
 CREATE TABLE IF NOT EXISTS `ctb`.`transferencia_atividade` (
@@ -310,7 +310,7 @@ CREATE TABLE IF NOT EXISTS `fatwin`.`nf` (
   `datavenc`  DATE,
   `datapag`   DATE,
   `flgst`     CHAR(1),            -- P, C, R, J
-  `itensserv` TEXT
+  `itensserv` TEXT               -- itens cobrados: "codigo=valor;codigo=valor" (buscavaloritem)
 );
 
 CREATE TABLE IF NOT EXISTS `fatwin`.`unida` (
@@ -323,8 +323,9 @@ CREATE TABLE IF NOT EXISTS `fatwin`.`unidb` (
   `data_ligacao` DATE
 );
 
--- Valor de um item de serviço da fatura. O formato de itensserv não é
--- conhecido: devolve 0, só para a consulta rodar.
+-- Valor do item de código p_codigo em itensserv ("codigo=valor;codigo=valor", valor com
+-- ponto decimal); 0 se a fatura não tem o item, NULL sem fatura.
 CREATE FUNCTION IF NOT EXISTS `fatwin`.`buscavaloritem`(`p_itens` TEXT, `p_codigo` VARCHAR(20))
   RETURNS DECIMAL(15,2) DETERMINISTIC NO SQL
-  RETURN 0;
+  RETURN IF(LOCATE(CONCAT(';', p_codigo, '='), CONCAT(';', p_itens)) = 0, 0,
+            CAST(SUBSTRING_INDEX(SUBSTRING_INDEX(CONCAT(';', p_itens), CONCAT(';', p_codigo, '='), -1), ';', 1) AS DECIMAL(15,2)));

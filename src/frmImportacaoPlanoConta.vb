@@ -655,7 +655,7 @@ Public Class frmImportacaoPlanoConta
 
         For x As Integer = 1 To pelan.Worksheets(0).Rows.Count
             strSql = "insert into `" & strBD_PlanoContas & "`.plano_contas_referencial set "
-            strSql += "id_string='" & EscaparSql(pelan.Worksheets(0).Cells("A" & x.ToString).Value) & "',"
+            strSql += "id='" & EscaparSql(pelan.Worksheets(0).Cells("A" & x.ToString).Value) & "',"
             strSql += "descricao='" & EscaparSql(pelan.Worksheets(0).Cells("B" & x.ToString).Value) & "',"
             strSql += "observacao='" & EscaparSql(pelan.Worksheets(0).Cells("C" & x.ToString).Value) & "',"
             strSql += "tipo='" & EscaparSql(pelan.Worksheets(0).Cells("F" & x.ToString).Value) & "',"

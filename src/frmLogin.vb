@@ -11,8 +11,10 @@ Public Class frmLogin
             Exit Sub
         End If
 
-        ' Usuário de suporte: login "nss" com a senha de suporte entra como id 0.
+        ' Usuário de suporte: login "nss" com a senha de suporte entra como id 0 (conectado, como os
+        ' outros, com o perfil ativo).
         If LCase(txtLogin.Text) = "nss" And txtSenha.Text = modLocal.senha_nss Then
+            If ConsultarParametros("SELECT 1", True) Is Nothing Then Exit Sub
             usuario.id = 0
             usuario.nome = "Suporte"
             usuario.login = "nss"
@@ -50,6 +52,8 @@ Public Class frmLogin
     End Sub
 
     Private Sub btConexao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btConexao.Click
+        ' O próximo Entrar conecta com o perfil que ficar ativo.
+        Desconectar()
         frmMySqlConfig.formQueChamou = "frmLogin"
         frmMySqlConfig.Show()
         Me.Hide()

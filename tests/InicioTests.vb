@@ -52,6 +52,7 @@ Public Class InicioTests
 
         Assert.Equal(0, Modulos.classPrincipal.usuario.id)
         Assert.True(principal.MenuManutencao.Visible)
+        Assert.Equal("127.0.0.1", principal.labelHostname.Text)
     End Sub
 
     <Fact>
@@ -115,28 +116,44 @@ Public Class InicioTests
     End Sub
 
     <Fact>
-    Public Sub ConfigurarConexaoPeloLoginVoltaAoLogin()
+    Public Sub PerfilAtivadoPeloLoginValeNoEntrarSeguinte()
         Dim frmL = Padrao(Of frmLogin)()
         frmL.Show()
-
-        frmL.btConexao.PerformClick()
-        Dim cfg = Programa.Aberto(Of frmMySqlConfig)()
-        Assert.False(frmL.Visible)
         Try
-            cfg.InserirPerfil("Teste Login")
-            cfg.btConfirmar.PerformClick()
+            ' Porta errada: Entrar não conecta.
+            AtivarPeloLogin(frmL, "Teste Errado", "1")
+            frmL.txtLogin.Text = "demo"
+            frmL.txtSenha.Text = "demo"
+            frmL.btEntrar.PerformClick()
+            Assert.Contains("Ocorreu um erro ao acessar o banco de dados.", Dialogos.UltimaMensagem)
+            Assert.Null(Programa.Principal())
 
-            Assert.True(Padrao(Of frmLogin)().Visible)
-            Assert.Equal("Teste Login", My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Fabrikam Labs\CTB.NET", "MySqlPerfil", ""))
+            ' O perfil certo, sem reiniciar nada: Entrar abre a janela principal.
+            AtivarPeloLogin(frmL, "Teste Certo", If(Environment.GetEnvironmentVariable("CTB_DB_PORT"), "3307"))
+            frmL.btEntrar.PerformClick()
+            Dialogos.Esperar(300)
+            Assert.NotNull(Programa.Principal())
+            Assert.Equal("Teste Certo", My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Fabrikam Labs\CTB.NET", "MySqlPerfil", ""))
         Finally
-            Dim chave = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Fabrikam Labs\CTB.NET\conexoes", True)
-            chave.DeleteValue("Teste Login", False)
-            chave = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Fabrikam Labs\CTB.NET\conexoes\detalhes", True)
-            For Each detalhe In {"Host", "User", "Pass", "Port"}
-                chave.DeleteValue("Teste Login;" & detalhe, False)
+            For Each perfil In {"Teste Errado", "Teste Certo"}
+                My.Computer.Registry.CurrentUser.OpenSubKey("Software\Fabrikam Labs\CTB.NET\conexoes", True).DeleteValue(perfil, False)
+                For Each detalhe In {"Host", "User", "Pass", "Port"}
+                    My.Computer.Registry.CurrentUser.OpenSubKey("Software\Fabrikam Labs\CTB.NET\conexoes\detalhes", True).DeleteValue(perfil & ";" & detalhe, False)
+                Next
             Next
             Programa.ApontarPerfil()
         End Try
+    End Sub
+
+    ' "Configurar Conexão..." do login: um perfil novo com a porta dada, confirmado (e salvo).
+    Private Shared Sub AtivarPeloLogin(ByVal frmL As frmLogin, ByVal perfil As String, ByVal porta As String)
+        frmL.btConexao.PerformClick()
+        Dim cfg = Programa.Aberto(Of frmMySqlConfig)()
+        Assert.False(frmL.Visible)
+        cfg.InserirPerfil(perfil)
+        cfg.txtPort.Text = porta
+        cfg.btConfirmar.PerformClick()
+        Assert.True(frmL.Visible)
     End Sub
 
 End Class

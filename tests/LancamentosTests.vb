@@ -49,6 +49,11 @@ Public Class LancamentosTests
         Assert.Equal("Valor de Débito (R$): 1.234,56", frm.lblValorDebito.Text)
         Assert.Equal("", frm.txtCodigoLote.Text)
         Assert.True(frm.btSalvar.Enabled)
+
+        ' Excluído, as linhas vão com o cabeçalho.
+        frm.btExcluir.PerformClick()
+        Assert.Equal("Confirmação: Registro excluído com sucesso.", Dialogos.UltimaMensagem)
+        Assert.Equal("0|0", Valor("SELECT CONCAT_WS('|',(SELECT COUNT(*) FROM diario WHERE id=?),(SELECT COUNT(*) FROM diario_det WHERE id_diario=?))", id, id))
     End Sub
 
     <Fact>

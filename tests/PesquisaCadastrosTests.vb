@@ -122,7 +122,11 @@ Public Class PesquisaCadastrosTests
             frm.btSalvar.PerformClick()
             Assert.Equal("Salvo: Registro salvo com sucesso.", Dialogos.UltimaMensagem)
         Next
-        Dim rs = Linha("select tipo,somatorio from `" & CTB.NET.modLocal.strBD_PlanoContas & "`.plano_contas_referencial where id=?", "TP.2")
+        ' Salvar de novo o grupo novo: o banco recusa o código repetido.
+        frm.btSalvar.PerformClick()
+        Assert.Contains("Ocorreu um erro ao acessar o banco de dados.", Dialogos.UltimaMensagem)
+        Dim rs = Linha("select tipo,somatorio,count(*) from `" & CTB.NET.modLocal.strBD_PlanoContas & "`.plano_contas_referencial where id=?", "TP.2")
+        Assert.Equal(1L, CLng(rs(2).Value))
         Assert.Equal("DRE S", rs("tipo").Value & " " & rs("somatorio").Value)
 
         frm.btNovo.PerformClick()

@@ -216,7 +216,13 @@ Public Class PlanilhasTests
             frm.btPesqArquivo.PerformClick()
             frm.btImportar.PerformClick()
             Assert.Equal("PLN.1 ATIVO PLANILHA OBS 1 BP|PLN.2 RESULTADO PLANILHA OBS 2 DRE",
-                         CStr(Valor("select group_concat(concat_ws(' ', id_string, descricao, observacao, tipo) order by id_string separator '|') from `" & pc & "`.plano_contas_referencial where id_string like 'PLN.%'")))
+                         CStr(Valor("select group_concat(concat_ws(' ', id, descricao, observacao, tipo) order by id separator '|') from `" & pc & "`.plano_contas_referencial where id like 'PLN.%'")))
+            ' Cadastros > Plano Referencial acha o grupo importado pelo código.
+            Dim grupo = AbrirPeloMenu(Of frmCadastroPlanoContasRef)(principal.GrupoToolStripMenuItem)
+            grupo.LocalizarGrupo("PLN.2")
+            Assert.Equal("RESULTADO PLANILHA", grupo.txtDescricao.Text)
+            Assert.True(grupo.rbDRE.Checked)
+            grupo.Close()
 
             ' De-Para, Completo (apaga só as contas da empresa, conta_empresa=1): a linha de grau 7
             ' e tipo S é corrigida e aparece no log.
@@ -244,7 +250,7 @@ Public Class PlanilhasTests
                          CStr(Valor("select group_concat(concat_ws(' ', conta_impressao, id_conta_debito, id_conta_credito) order by descricao_transferencia separator '|') from `" & pc & "`.transferencia_atividade")))
             Assert.Equal("22 6105.1 6X05.1", CStr(Valor("select concat_ws(' ', id_conta_adm, conta_adm, conta_lancto) from `" & pc & "`.transferencia_atv_soma")))
         Finally
-            ExecutarSql("delete from `" & pc & "`.plano_contas_referencial where id_string like 'PLN.%'")
+            ExecutarSql("delete from `" & pc & "`.plano_contas_referencial where id like 'PLN.%'")
             ExecutarSql("update `" & pc & "`.plano_contas set id_pc_antigo=null where id=7")
             ExecutarSql("delete from `" & pc & "`.plano_contas where conta in ('1102.1.01.05.00.0.009', '2101.1.00.00.00.0.009', '6101.1.00.00.00.0.009')")
             ExecutarSql("delete from `" & pc & "`.plano_contas_antigo where conta_formatada like '110.01.1.1.01.00.00_'")
@@ -411,7 +417,7 @@ Public Class PlanilhasTests
         Finally
             ExecutarSql("truncate tmp_diario")
             ExecutarSql("truncate tmp_diario_det")
-            ExecutarSql("delete from diario where id in (select id_diario from diario_det where descricao_historico_padrao like 'PLANILHA TESTE %')")
+            ExecutarSql("delete from diario where find_in_set(id, ?)", ValorSql("select group_concat(id_diario) from diario_det where descricao_historico_padrao like 'PLANILHA TESTE %'"))
             ExecutarSql("delete from diario_det where descricao_historico_padrao like 'PLANILHA TESTE %'")
         End Try
     End Sub

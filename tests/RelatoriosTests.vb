@@ -182,14 +182,14 @@ Public Class RelatoriosTests
             Assert.True(Executar(strEmpresa))
             Executar("INSERT INTO ctb_selritra.configuracoes SELECT * FROM ctb_demo.configuracoes")
             Executar("INSERT INTO ctb_selritra.empresa (id_empresa, razao_social, logotipo) SELECT 2, 'SELRITRA TESTE', logotipo FROM ctb_demo.empresa")
-            ' O faturamento: um consumidor com fatura de capital social (unidade do grupo A ligada) e um sem fatura.
+            ' O faturamento: um consumidor com fatura paga dos três itens de capital social (unidade do
+            ' grupo A ligada) e um com fatura sem nenhum deles.
             Executar("INSERT INTO fatwin.consum (consreg, matricula, nome, dt_cadastro, cgc) VALUES " &
                      "(9901, '101', 'CONSUMIDOR LIGADO', '2016-12-05', '111'), (9902, '102', 'CONSUMIDOR SEM FATURA', '2016-12-06', '222')")
             Executar("INSERT INTO fatwin.nf (cons_id, unid_id, grupo, zona, livro, conta, mesano, datavenc, datapag, flgst, itensserv) VALUES " &
-                     "(9901, 9901, 'A', '1', '2', '3', '12/2016', '2016-12-20', '2016-12-18', 'P', '9080010007')")
-            Executar("INSERT INTO fatwin.unida (unid_id, data_ligacao) VALUES (9901, '2016-12-12')")
-            ' O formato de itensserv é do faturamento: aqui, a lista dos itens cobrados, cada um valendo 50.
-            Executar("CREATE OR REPLACE FUNCTION fatwin.buscavaloritem(p_itens TEXT, p_codigo VARCHAR(20)) RETURNS DECIMAL(15,2) DETERMINISTIC NO SQL RETURN IF(FIND_IN_SET(p_codigo, p_itens) > 0, 50, 0)")
+                     "(9901, 9901, 'A', '1', '2', '3', '12/2016', '2016-12-20', '2016-12-18', 'P', '1010000001=80.00;9080010007=50.00;9080000007=20.00;9080000008=30.50'), " &
+                     "(9902, 9902, 'A', '1', '2', '4', '12/2016', '2016-12-20', NULL, 'P', '1010000001=80.00')")
+            Executar("INSERT INTO fatwin.unida (unid_id, data_ligacao) VALUES (9901, '2016-12-12'), (9902, '2016-12-13')")
 
             Dim frm = Programa.Entrar("nss", modLocal.senha_nss, "SELRITRA")
             Assert.Equal("ctb_selritra", Modulos.classPrincipal.strBancoDados)
@@ -214,7 +214,7 @@ Public Class RelatoriosTests
             Assert.Equal("CONSUMIDOR LIGADO", rpt.Dados.Rows(0)("nome"))
             Assert.Equal("12/12/2016", rpt.Dados.Rows(0)("data_ligacao"))
             Assert.Equal("Paga", rpt.Dados.Rows(0)("situacao_nf"))
-            Assert.Equal(50D, CDec(Val(rpt.Dados.Rows(0)("cap_social"))))
+            Assert.Equal({50D, 20D, 30.5D}, {CDec(rpt.Dados.Rows(0)("cap_social")), CDec(rpt.Dados.Rows(0)("cap_social_distribuicao")), CDec(rpt.Dados.Rows(0)("cap_social_geracao"))})
 
             rpt = Imprimir(f.btImprimirFaturas)
             Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
@@ -222,13 +222,13 @@ Public Class RelatoriosTests
             Assert.Equal(1, rpt.Dados.Rows.Count)
             Assert.Equal("CONSUMIDOR SEM FATURA", rpt.Dados.Rows(0)("nome"))
             Assert.Equal("Em aberto", rpt.Dados.Rows(0)("situacao_nf"))
+            Assert.Equal("", rpt.Dados.Rows(0)("cap_social") & rpt.Dados.Rows(0)("cap_social_distribuicao") & rpt.Dados.Rows(0)("cap_social_geracao"))
         Finally
             Programa.Sair()
             Executar("DROP DATABASE IF EXISTS ctb_selritra")
             Executar("DELETE FROM fatwin.consum WHERE consreg IN (9901, 9902)")
-            Executar("DELETE FROM fatwin.nf WHERE cons_id=9901")
-            Executar("DELETE FROM fatwin.unida WHERE unid_id=9901")
-            Executar("CREATE OR REPLACE FUNCTION fatwin.buscavaloritem(p_itens TEXT, p_codigo VARCHAR(20)) RETURNS DECIMAL(15,2) DETERMINISTIC NO SQL RETURN 0")
+            Executar("DELETE FROM fatwin.nf WHERE cons_id IN (9901, 9902)")
+            Executar("DELETE FROM fatwin.unida WHERE unid_id IN (9901, 9902)")
         End Try
 
         ' Nas outras empresas o menu não aparece.
