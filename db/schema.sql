@@ -138,10 +138,9 @@ CREATE TABLE IF NOT EXISTS `ctb`.`plano_contas_antigo` (
   PRIMARY KEY (`id`)
 );
 
--- id é um código digitado ('1.1.00.0'). Sem chave: a importação grava linhas
--- sem id e o mesmo id se repete por id_empresa.
+-- id é um código digitado ('1.1.00.0'), um por empresa (id_empresa 0 no plano único).
 CREATE TABLE IF NOT EXISTS `ctb`.`plano_contas_referencial` (
-  `id`                VARCHAR(100) NOT NULL, -- o código do grupo
+  `id`                VARCHAR(100) NOT NULL,
   `id_empresa`        INT NOT NULL DEFAULT 0,
   `descricao`         VARCHAR(255),
   `observacao`        VARCHAR(255),
