@@ -37,6 +37,10 @@ Public Class frmCadastroHistorico
 
       End If
     End If
+
+    If rs.State = ADODB.ObjectStateEnum.adStateOpen Then
+      rs.Close()
+    End If
   End Sub
 
   Private Sub btPesquisar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btPesquisar.Click
