@@ -56,6 +56,7 @@ Public Class frmCadastroLote
                 End If
             End If
         End If
+        If rst.State = ADODB.ObjectStateEnum.adStateOpen Then rst.Close()
     End Sub
 
     Private Sub txtCodigo_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCodigo.KeyDown
