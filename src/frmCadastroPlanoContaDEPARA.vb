@@ -123,7 +123,7 @@ Public Class frmCadastroPlanoContaDEPARA
             Dim sSQL As String
 
             'Obter o plano de contas
-            sSQL = "select id from `" & strBD_PlanoContas & "`.plano_contas where conta_impressao='" & TextoSQL(txtConta2015.Text) & "'"
+            sSQL = "select id from `" & strBD_PlanoContas & "`.plano_contas where conta_impressao='" & TextoSQL(RemoveZeroConta(txtConta2015.Text)) & "'"
             Dim rs As New Recordset
             Dim blnEncontrou As Boolean = False
 
@@ -180,6 +180,8 @@ Public Class frmCadastroPlanoContaDEPARA
                 sSQL &= " where id=" & GetValorCampoTabela("id_diario_det", "plano_de_para", "id=" & txtCodigoPrincipal.Text, 0)
 
                 If Not Executar(sSQL, True, True, 0) Then erros += 1
+            Else
+                erros += 1
             End If
 
             If Not Executar("delete from plano_de_para where id=" & txtCodigoPrincipal.Text, True, True, 0) Then erros += 1
