@@ -38,7 +38,7 @@ Public Class frmCadastroPlanoContasRef
             Select Case MsgBox("Deseja excluir o grupo?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Confirmação de exclusão")
 
                 Case MsgBoxResult.Yes
-                    Dim strSQL_Grupo As String = "delete from " & modLocal.strBD_PlanoContas & ".plano_contas_referencial where id='" & EscaparSQL(txtCodigoPrincipal.Text) & "'"
+                    Dim strSQL_Grupo As String = "delete from " & modLocal.strBD_PlanoContas & ".plano_contas_referencial where id='" & EscaparSQL(txtCodigoPrincipal.Text) & "'" & IIf(Not blnPlanoUnico, " and id_empresa=" & intIdEmpresa, "")
 
                     If classMySQL.Executar(strSQL_Grupo, True, True, 0) Then
 
@@ -103,12 +103,13 @@ Public Class frmCadastroPlanoContasRef
             ' An update keeps the loaded key, so editing the code box does not rename the record.
             ' Only an insert takes its id from the code box.
             If txtCodigoPrincipal.Text.Length > 0 Then
-                strSQL += " where id='" & EscaparSQL(txtCodigoPrincipal.Text) & "'"
+                strSQL += " where id='" & EscaparSQL(txtCodigoPrincipal.Text) & "'" & IIf(Not blnPlanoUnico, " and id_empresa=" & intIdEmpresa, "")
             Else
                 strSQL += ", id='" & EscaparSQL(txtCodigoString.Text) & "'"
             End If
 
             If classMySQL.Executar(strSQL, True, True, 0) Then
+                If txtCodigoPrincipal.Text.Length = 0 Then txtCodigoPrincipal.Text = txtCodigoString.Text
                 MsgBox("Registro salvo com sucesso.", MsgBoxStyle.Information, "Salvo")
             End If
 
@@ -198,6 +199,8 @@ Public Class frmCadastroPlanoContasRef
 
             End If
         End If
+
+        If Rst.State = ObjectStateEnum.adStateOpen Then Rst.Close()
 
         ' The baseline is set even when no row is found.
         verificaAlteracao = txtCodigoString.Text

@@ -122,9 +122,10 @@ Public Class PesquisaCadastrosTests
             frm.btSalvar.PerformClick()
             Assert.Equal("Salvo: Registro salvo com sucesso.", Dialogos.UltimaMensagem)
         Next
-        ' Salvar de novo o grupo novo: o banco recusa o código repetido.
+        ' Salvar de novo o grupo novo, alterado: atualiza o mesmo código.
+        frm.txtDescricao.Text = "Teste pesquisa grupo TP.2 alterado"
         frm.btSalvar.PerformClick()
-        Assert.Contains("Ocorreu um erro ao acessar o banco de dados.", Dialogos.UltimaMensagem)
+        Assert.Equal("Salvo: Registro salvo com sucesso.", Dialogos.UltimaMensagem)
         Dim rs = Linha("select tipo,somatorio,count(*) from `" & CTB.NET.modLocal.strBD_PlanoContas & "`.plano_contas_referencial where id=?", "TP.2")
         Assert.Equal(1L, CLng(rs(2).Value))
         Assert.Equal("DRE S", rs("tipo").Value & " " & rs("somatorio").Value)
@@ -134,7 +135,7 @@ Public Class PesquisaCadastrosTests
         Escolher("grupo TP.2")
 
         Assert.Equal("TP.2", frm.txtCodigoPrincipal.Text)
-        Assert.Equal("Teste pesquisa grupo TP.2", frm.txtDescricao.Text)
+        Assert.Equal("Teste pesquisa grupo TP.2 alterado", frm.txtDescricao.Text)
         Assert.True(frm.rbDRE.Checked)
     End Sub
 
