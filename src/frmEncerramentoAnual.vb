@@ -3,6 +3,8 @@ Imports Modulos.classPrincipal
 
 Public Class frmEncerramentoAnual
 
+    Private blnErroProcessar As Boolean = False
+
     Private Sub btFechar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btFechar.Click
         Me.Close()
     End Sub
@@ -20,7 +22,7 @@ Public Class frmEncerramentoAnual
         ' string pieces join to "YYYY12", which is then stored as a Double.
         anomes = Strings.Right(Format(dtpMesAno.Value, "MM/yyyy"), 4) & Strings.Left(Format(dtpMesAno.Value, "MM/yyyy"), 2)
         dtIni = CDate("01/" & Format(dtpMesAno.Value, "MM/yyyy"))
-        dtFim = CDate(GetUltimoDiaMes(CInt(Strings.Left(CStr(dtpMesAno.Value), 2)), CInt(Strings.Right(CStr(dtpMesAno.Value), 4))) & "/" & Format(dtpMesAno.Value, "MM/yyyy"))
+        dtFim = CDate(GetUltimoDiaMes(Month(dtpMesAno.Value), Year(dtpMesAno.Value)) & "/" & Format(dtpMesAno.Value, "MM/yyyy"))
 
         'Inicia Transação
         Call Executar("START TRANSACTION", True, True, 0)
@@ -47,7 +49,7 @@ Public Class frmEncerramentoAnual
                 sql = "insert into diario set "
                 ' The header is dated on the last day of the open month and formatted as
                 ' yyyy-MM-dd for MySQL.
-                sql = sql & "data='" & Format(CDate(GetUltimoDiaMes(CInt(Strings.Left(CStr(dtpMesAno.Value), 2)), CInt(Strings.Right(CStr(dtpMesAno.Value), 4))) & "/" & Format(dtpMesAno.Value, "MM/yyyy")), "yyyy-MM-dd") & "',"
+                sql = sql & "data='" & Format(dtFim, "yyyy-MM-dd") & "',"
                 sql = sql & "tipo='" & tipo & "',"
                 sql = sql & "partida='S',"
                 sql = sql & "anomes=" & anomes & ","
@@ -88,13 +90,17 @@ Public Class frmEncerramentoAnual
                 Else
                     nErros = nErros + 1
                 End If
-            Else
-                nErros = nErros + 1
             End If
+            rst.Close()
         End If
 
         'Confirma exclusão
-        Call Executar("COMMIT", True, True, 0)
+        If nErros = 0 Then
+            Call Executar("COMMIT", True, True, 0)
+        Else
+            Call Executar("ROLLBACK", True, True, 0)
+            blnErroProcessar = True
+        End If
         'Fecha mensagem aguarde
         frm.Close()
     End Sub
@@ -327,13 +333,13 @@ Public Class frmEncerramentoAnual
                 txtSocSaldoDif.Text = Format(saldoDiff, "Standard")
                 ' The Text = 0 tests convert the formatted text to a number. This relies on R
                 ' (and, for F and 2, on S) having been analysed first in the same run.
-                If saldoDiff <> 0 And txtRegSaldoDif.Text = 0 Then btLctoSoc.Enabled = True
+                If saldoDiff <> 0 And txtRegSaldoDif.Text <> "" AndAlso txtRegSaldoDif.Text = 0 Then btLctoSoc.Enabled = True
             Case "F"
                 txtFisSaldoDif.Text = Format(saldoDiff, "Standard")
-                If saldoDiff <> 0 And txtRegSaldoDif.Text = 0 And txtSocSaldoDif.Text = 0 Then btLctoFiscal.Enabled = True
+                If saldoDiff <> 0 And txtRegSaldoDif.Text <> "" And txtSocSaldoDif.Text <> "" AndAlso (txtRegSaldoDif.Text = 0 And txtSocSaldoDif.Text = 0) Then btLctoFiscal.Enabled = True
             Case "2"
                 txtFis2SaldoDif.Text = Format(saldoDiff, "Standard")
-                If saldoDiff <> 0 And txtRegSaldoDif.Text = 0 And txtSocSaldoDif.Text = 0 Then btLctoFiscal2.Enabled = True
+                If saldoDiff <> 0 And txtRegSaldoDif.Text <> "" And txtSocSaldoDif.Text <> "" AndAlso (txtRegSaldoDif.Text = 0 And txtSocSaldoDif.Text = 0) Then btLctoFiscal2.Enabled = True
         End Select
     End Sub
 
@@ -370,7 +376,7 @@ Public Class frmEncerramentoAnual
         frm.rbRegulatorio.Checked = True
         frm.txtDescricaoHistoricoCred.Text = Replace(txtHistorico.Text, "[MESANO]", Format(dtpMesAno.Value, "MM/yyyy"))
         frm.txtDescricaoHistoricoDeb.Text = Replace(txtHistorico.Text, "[MESANO]", Format(dtpMesAno.Value, "MM/yyyy"))
-        frm.dtpData.Value = CDate(GetUltimoDiaMes(CInt(Strings.Left(dtpMesAno.Value, 2)), CInt(Strings.Right(dtpMesAno.Value, 4))) & "/" & Format(dtpMesAno.Value, "MM/yyyy"))
+        frm.dtpData.Value = CDate(GetUltimoDiaMes(Month(dtpMesAno.Value), Year(dtpMesAno.Value)) & "/" & Format(dtpMesAno.Value, "MM/yyyy"))
         frm.txtContaDebito.Focus()
     End Sub
 
@@ -381,12 +387,13 @@ Public Class frmEncerramentoAnual
         frm.rbSocietario.Checked = True
         frm.txtDescricaoHistoricoCred.Text = Replace(txtHistorico.Text, "[MESANO]", Format(dtpMesAno.Value, "MM/yyyy"))
         frm.txtDescricaoHistoricoDeb.Text = Replace(txtHistorico.Text, "[MESANO]", Format(dtpMesAno.Value, "MM/yyyy"))
-        frm.dtpData.Value = CDate(GetUltimoDiaMes(CInt(Strings.Left(dtpMesAno.Value, 2)), CInt(Strings.Right(dtpMesAno.Value, 4))) & "/" & Format(dtpMesAno.Value, "MM/yyyy"))
+        frm.dtpData.Value = CDate(GetUltimoDiaMes(Month(dtpMesAno.Value), Year(dtpMesAno.Value)) & "/" & Format(dtpMesAno.Value, "MM/yyyy"))
         frm.txtContaDebito.Focus()
     End Sub
 
 
     Private Sub btSalvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btSalvar.Click
+        blnErroProcessar = False
         '1 - Regulatório
         If (CDbl(txtRegSaldo6.Text) <> 0 Or CDbl(txtRegSaldo7.Text) <> 0) And CDbl(txtRegSaldoDif.Text) = 0 Then
             Call Processar("R")
@@ -396,14 +403,18 @@ Public Class frmEncerramentoAnual
             Call Processar("S")
         End If
         '3 - Fiscal
-        If (CDbl(txtFisSaldo6.Text) <> 0 Or CDbl(txtFisSaldo7.Text) <> 0) And CDbl(txtFisSaldoDif.Text) = 0 Then
+        If txtFisSaldo6.Text <> "" And txtFisSaldo7.Text <> "" And txtFisSaldoDif.Text <> "" AndAlso ((CDbl(txtFisSaldo6.Text) <> 0 Or CDbl(txtFisSaldo7.Text) <> 0) And CDbl(txtFisSaldoDif.Text) = 0) Then
             Call Processar("F")
         End If
         '4 - Fiscal 2
-        If (CDbl(txtFis2Saldo6.Text) <> 0 Or CDbl(txtFis2Saldo7.Text) <> 0) And CDbl(txtFis2SaldoDif.Text) = 0 Then
+        If txtFis2Saldo6.Text <> "" And txtFis2Saldo7.Text <> "" And txtFis2SaldoDif.Text <> "" AndAlso ((CDbl(txtFis2Saldo6.Text) <> 0 Or CDbl(txtFis2Saldo7.Text) <> 0) And CDbl(txtFis2SaldoDif.Text) = 0) Then
             Call Processar("2")
         End If
 
+        If blnErroProcessar Then
+            MsgBox("Ocorreram erros ao gravar os lançamentos de encerramento anual." & vbNewLine & vbNewLine & "Os lançamentos do tipo com erro foram desfeitos.", MsgBoxStyle.Critical, "Atenção")
+            Exit Sub
+        End If
         ' The button is disabled after processing and is enabled again only by a later change to
         ' the difference boxes.
         MsgBox("Lançamentos de Encerramento Anual foram realizados com sucesso." & vbNewLine & vbNewLine & "Processe o balancete de cada tipo para verificar o zeramento.", MsgBoxStyle.Information, "Atenção")
@@ -417,7 +428,7 @@ Public Class frmEncerramentoAnual
         frm.rbFiscal.Checked = True
         frm.txtDescricaoHistoricoCred.Text = Replace(txtHistorico.Text, "[MESANO]", Format(dtpMesAno.Value, "MM/yyyy"))
         frm.txtDescricaoHistoricoDeb.Text = Replace(txtHistorico.Text, "[MESANO]", Format(dtpMesAno.Value, "MM/yyyy"))
-        frm.dtpData.Value = CDate(GetUltimoDiaMes(CInt(Strings.Left(dtpMesAno.Value, 2)), CInt(Strings.Right(dtpMesAno.Value, 4))) & "/" & Format(dtpMesAno.Value, "MM/yyyy"))
+        frm.dtpData.Value = CDate(GetUltimoDiaMes(Month(dtpMesAno.Value), Year(dtpMesAno.Value)) & "/" & Format(dtpMesAno.Value, "MM/yyyy"))
         frm.txtContaDebito.Focus()
     End Sub
 
@@ -428,7 +439,7 @@ Public Class frmEncerramentoAnual
         frm.rbFiscal2.Checked = True
         frm.txtDescricaoHistoricoCred.Text = Replace(txtHistorico.Text, "[MESANO]", Format(dtpMesAno.Value, "MM/yyyy"))
         frm.txtDescricaoHistoricoDeb.Text = Replace(txtHistorico.Text, "[MESANO]", Format(dtpMesAno.Value, "MM/yyyy"))
-        frm.dtpData.Value = CDate(GetUltimoDiaMes(CInt(Strings.Left(dtpMesAno.Value, 2)), CInt(Strings.Right(dtpMesAno.Value, 4))) & "/" & Format(dtpMesAno.Value, "MM/yyyy"))
+        frm.dtpData.Value = CDate(GetUltimoDiaMes(Month(dtpMesAno.Value), Year(dtpMesAno.Value)) & "/" & Format(dtpMesAno.Value, "MM/yyyy"))
         frm.txtContaDebito.Focus()
     End Sub
 
