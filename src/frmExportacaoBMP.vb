@@ -51,6 +51,7 @@ Public Class frmExportacaoBMP
             If rs.RecordCount > 0 Then
                 If Math.Round(rs.Fields("deb").Value, 2) <> Math.Round(rs.Fields("cred").Value, 2) Then
                     MsgBox("Existem diferenças entre débito/crédito:" & vbNewLine & vbNewLine & "Débito : " & Format(rs.Fields("deb").Value, "Standard") & vbNewLine & "Crédito: " & Format(rs.Fields("cred").Value, "Standard") & vbNewLine & vbNewLine & "Verifique antes de continuar.", MsgBoxStyle.Exclamation, "Atenção!")
+                    rs.Close()
                     Exit Sub
                 End If
             End If
@@ -75,8 +76,7 @@ Public Class frmExportacaoBMP
             End If
         End If
         Dim strFile As String = ""
-        fbd.ShowDialog(Me)
-        strFile = fbd.SelectedPath
+        If fbd.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then strFile = fbd.SelectedPath
         If strFile.Length <= 0 Then
             MsgBox("Selecione o local onde será salvo o arquivo antes de continuar.", MsgBoxStyle.Exclamation, "Atenção!")
             Exit Sub
@@ -130,6 +130,7 @@ Public Class frmExportacaoBMP
         oFile.Write("</contas>" & vbNewLine)
         oFile.Write("</BMP>")
         oFile.Close()
+        rs.Close()
 
         MsgBox("Arquivo BMP " & strFile & " gerado com sucesso.", MsgBoxStyle.Information, "Concluído.")
     End Sub

@@ -550,8 +550,7 @@ Public Class frmLocalizarLancto
         Dim linha As Double = 5
         Dim arquivo As String = ""
 
-        fbd.ShowDialog(Me)
-        arquivo = fbd.SelectedPath
+        If fbd.ShowDialog(Me) = DialogResult.OK Then arquivo = fbd.SelectedPath
 
         If arquivo.Length <= 0 Then
             MsgBox("Selecione o local onde será salvo o arquivo antes de continuar.", MsgBoxStyle.Exclamation, "Atenção!")

@@ -31,8 +31,7 @@ Partial Public Class frmRelBalancete
         Dim arquivo As ExcelFile
         Dim intLinha As Integer
 
-        fbd.ShowDialog(Me)
-        strPastaSelecionada = fbd.SelectedPath
+        If fbd.ShowDialog(Me) = DialogResult.OK Then strPastaSelecionada = fbd.SelectedPath
         If strPastaSelecionada.Length <= 0 Then
             MsgBox("Selecione o local onde será salvo o arquivo antes de continuar.", vbExclamation, "Atenção!")
             Exit Sub

@@ -226,9 +226,7 @@ Partial Public Class frmRelBalancete
         Dim strAux As String = ""
         Dim strArquivo As String = ""
 
-        fbd.ShowDialog(Me)
-
-        strArquivo = fbd.SelectedPath
+        If fbd.ShowDialog(Me) = DialogResult.OK Then strArquivo = fbd.SelectedPath
 
 
         Dim SQL As String
