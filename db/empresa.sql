@@ -162,7 +162,6 @@ CREATE TABLE IF NOT EXISTS `saldo_bmp` (
   `credito`         DECIMAL(15,2),
   `saldo_atual`     DECIMAL(15,2),
   `imprimir`        TINYINT(1) NOT NULL DEFAULT 0, -- ProcessarBMP não grava; depois vai sem aspas no SQL
-  `periodo`         DATE,                          -- só no ORDER BY do FCONT I155
   PRIMARY KEY (`id`)
 );
 

@@ -48,7 +48,7 @@ Partial Public Class frmExportacaoSPEDContab
                 ' code from escaping the closing quote of the MySQL literal.
                 strSQL = strSQL & " AND conta_formatada = '" & Strings.Replace(Strings.Replace(conta, "\", "\\"), "'", "''") & "'"
                 strSQL = strSQL & " and tipo='S'"
-                strSQL = strSQL & " ORDER BY periodo"
+                strSQL = strSQL & " ORDER BY anomes"
 
                 ' This replaces the monthly query entirely and sums the quarter into a single row.
                 If pTipoArquivo = "FCONT" And cmbApuracao.SelectedIndex = 1 Then
@@ -85,9 +85,12 @@ Partial Public Class frmExportacaoSPEDContab
                     strSQL = strSQL & " WHERE anomes>=" & Format(dtpDataInicial.Value, "yyyyMM") & " AND anomes<=" & Format(dtpDataFinal.Value, "yyyyMM")
                     strSQL = strSQL & " AND conta_formatada = '" & Strings.Replace(Strings.Replace(conta, "\", "\\"), "'", "''") & "'"
                     strSQL = strSQL & " and tipo='S'"
-                    ' The closing balance always comes from saldo_bmp over the full date range, in
-                    ' both monthly and quarterly mode.
-                    strSQL = strSQL & " ORDER BY periodo DESC LIMIT 1"
+                    ' The closing balance comes from saldo_bmp over the date range, limited to the
+                    ' quarter in quarterly mode.
+                    If pTipoArquivo = "FCONT" And cmbApuracao.SelectedIndex = 1 Then
+                        strSQL = strSQL & " AND QUARTER(CONCAT(anomes,'01'))=" & trimestre
+                    End If
+                    strSQL = strSQL & " ORDER BY anomes DESC LIMIT 1"
 
                     Consultar(strSQL, rstSaldos, True)
                     If rstSaldos.RecordCount > 0 Then
@@ -159,11 +162,9 @@ Partial Public Class frmExportacaoSPEDContab
         ' transaction.
         Executar("START TRANSACTION;", True, True, 0)
 
-        ' Month number is cut from the date's string form, so this relies on a dd/MM/yyyy display
-        ' format. When the final month number is lower than the initial one, the loop runs zero
-        ' times and nothing is written.
-        Dim x As Double = Val(Mid(dtpDataInicial.Value, 4, 2))
-        Dim y As Double = Val(Mid(dtpDataFinal.Value, 4, 2))
+        ' The loop runs once per month between the two pickers, across year boundaries.
+        Dim x As Double = 0
+        Dim y As Double = DateDiff(DateInterval.Month, dtpDataInicial.Value, dtpDataFinal.Value)
 
         For I As Double = x To y
 
@@ -176,8 +177,8 @@ Partial Public Class frmExportacaoSPEDContab
 
 
             lstrLayout = "|I150"
-            ' The first I150 starts on the picked day, which may fall mid-month. Later ones keep
-            ' that same day number, because dataInicio only moves by AddMonths.
+            ' The first I150 starts on the picked day, which may fall mid-month. Later ones start
+            ' on the first day of their month.
             lstrLayout += "|" & Format(dataInicio, "ddMMyyyy") '02 Data Inicial
             lstrLayout += "|" & Format(dataUltimoDiaDoMes, "ddMMyyyy") '03 Data Final
             lstrLayout += "|"
@@ -200,9 +201,9 @@ Partial Public Class frmExportacaoSPEDContab
                     credito = 0
                     conta = ValidarCampo(rst("conta"), "")
                     strSQL = "SELECT * FROM saldo_bmp"
-                    ' The period key is the start date's year plus loop month I. For example, year
-                    ' 2024 and I = 3 give 202403, so every month is read within that one year.
-                    strSQL = strSQL & " WHERE anomes=" & Format(Year(dataInicio), "0000") & Format(I, "00")
+                    ' The period key is the year and month of the current period. For example,
+                    ' March 2024 gives 202403.
+                    strSQL = strSQL & " WHERE anomes=" & Format(dataInicio, "yyyyMM")
                     strSQL = strSQL & " and tipo='S'"
                     strSQL = strSQL & " AND conta_formatada = '" & Strings.Replace(Strings.Replace(conta, "\", "\\"), "'", "''") & "'"
                     strSQL = strSQL & " ORDER BY anomes"
@@ -227,7 +228,7 @@ Partial Public Class frmExportacaoSPEDContab
                     If ValidarCampo(rst("grau"), "") = "7" Then
                         saldoAtual = 0
                         strSQL = "SELECT * FROM saldo_bmp"
-                        strSQL = strSQL & " WHERE anomes=" & Format(Year(dataInicio), "0000") & Format(I, "00")
+                        strSQL = strSQL & " WHERE anomes=" & Format(dataInicio, "yyyyMM")
                         strSQL = strSQL & " and tipo='S'"
                         strSQL = strSQL & " AND conta_formatada = '" & Strings.Replace(Strings.Replace(conta, "\", "\\"), "'", "''") & "'"
                         strSQL = strSQL & " ORDER BY anomes DESC LIMIT 1"
@@ -268,7 +269,7 @@ Partial Public Class frmExportacaoSPEDContab
                 rst.Close()
             Catch ex As Exception
             End Try
-            dataInicio = dataInicio.AddMonths(1)
+            dataInicio = dataPrimeiroDiaDoMes
         Next
         Executar("COMMIT;", True, True, 0)
     End Sub
