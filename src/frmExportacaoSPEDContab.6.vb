@@ -183,6 +183,7 @@ Partial Public Class frmExportacaoSPEDContab
         Else
             strSQL &= " AND INSTR(d.`descricao_historico_padrao`, 'ENCERRAMENTO DO EXERCÍCIO') > 0"
         End If
+        strSQL &= " ORDER BY c.id"
 
         classMySQL.Consultar(strSQL, rs_diario, True)
         If rs_diario.RecordCount > 0 Then
@@ -361,8 +362,8 @@ Partial Public Class frmExportacaoSPEDContab
 
             End If
             rs_diario_det.Close()
-            classMySQL.Executar("COMMIT;", True, True)
         Next
+        classMySQL.Executar("COMMIT;", True, True)
     End Sub
 
     ''' <summary>
