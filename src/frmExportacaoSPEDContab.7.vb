@@ -309,6 +309,7 @@ ProximaConta:
             If lrsCad.RecordCount > 0 Then
 
 
+                lstrTabela = "saldo_bmp"
                 pstrMsgImportacao = "(J210: Demonstração do Resultado do Exercício)"
                 Call AtualizarBarraProg(0, lrsCad.RecordCount)
 
