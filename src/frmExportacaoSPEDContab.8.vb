@@ -349,7 +349,7 @@ Partial Public Class frmExportacaoSPEDContab
                         strSQL = "SELECT * FROM `" & integracaoContabil & "`.ctb_saldos_societario"
                         strSQL = strSQL & " WHERE periodo BETWEEN '" & Format(dtpDataInicial.Value, "yyyy-MM-dd") & "' AND '" & Format(dtpDataFinal.Value, "yyyy-MM-dd") & "'"
                         strSQL = strSQL & " AND conta = '" & EscaparTextoSQL(conta) & "'"
-                        strSQL = strSQL & " ORDER BY periodo LIMIT 1"
+                        strSQL = strSQL & " ORDER BY periodo DESC LIMIT 1"
                         Consultar(strSQL, RSCheck)
                         If RSCheck.RecordCount > 0 Then
                             campo = RSCheck.Fields("saldoatual")
