@@ -78,7 +78,7 @@ Public Class frmImportacaoContabAntigo
         Dim sw As New System.IO.StreamWriter(strArqLog, True, System.Text.Encoding.Default)
 
 
-        If Microsoft.VisualBasic.Right(strArq, 1) = "x" Then
+        If LCase(Microsoft.VisualBasic.Right(strArq, 1)) = "x" Then
             efmOrigem.LoadXlsx(strArq, XlsxOptions.PreserveMakeCopy)
         Else
             efmOrigem.LoadXls(strArq)
@@ -181,7 +181,7 @@ Public Class frmImportacaoContabAntigo
                         Exit Sub
                     End If
 
-                    If Microsoft.VisualBasic.Right(strArq, 1) = "x" Then
+                    If LCase(Microsoft.VisualBasic.Right(strArq, 1)) = "x" Then
                         efmOrigem.LoadXlsx(strArq, XlsxOptions.PreserveMakeCopy)
                     Else
                         efmOrigem.LoadXls(strArq)
@@ -202,7 +202,7 @@ Public Class frmImportacaoContabAntigo
                         intCont += 1
                     Next
 
-                    If Microsoft.VisualBasic.Right(strArq, 1) = "x" Then
+                    If LCase(Microsoft.VisualBasic.Right(strArq, 1)) = "x" Then
                         Try
                             efmOrigem.SaveXlsx(strArq)
                         Catch ex As Exception
@@ -304,7 +304,7 @@ Public Class frmImportacaoContabAntigo
         Dim strSQL As String = ""
         Dim dblIdConta As Double = 0
 
-        If Microsoft.VisualBasic.Right(strArq, 1) = "x" Then
+        If LCase(Microsoft.VisualBasic.Right(strArq, 1)) = "x" Then
             efmOrigem.LoadXlsx(strArq, XlsxOptions.PreserveMakeCopy)
         Else
             efmOrigem.LoadXls(strArq)
@@ -624,7 +624,7 @@ Public Class frmImportacaoContabAntigo
                         Exit Sub
                     End If
                     Dim efmOrigem As New GemBox.Spreadsheet.ExcelFile
-                    If Microsoft.VisualBasic.Right(strArq, 1) = "x" Then
+                    If LCase(Microsoft.VisualBasic.Right(strArq, 1)) = "x" Then
                         efmOrigem.LoadXlsx(strArq, XlsxOptions.PreserveMakeCopy)
                     Else
                         efmOrigem.LoadXls(strArq)
@@ -652,7 +652,7 @@ Public Class frmImportacaoContabAntigo
                             rsNOVO.MoveNext()
                         Loop
 
-                        If Microsoft.VisualBasic.Right(strArq, 1) = "x" Then
+                        If LCase(Microsoft.VisualBasic.Right(strArq, 1)) = "x" Then
                             efmOrigem.SaveXlsx(strArq)
                             efmOrigem.ClosePreservedXlsx()
                         Else
@@ -862,7 +862,7 @@ Public Class frmImportacaoContabAntigo
                         Exit Sub
                     End If
                     Dim efmOrigem As New GemBox.Spreadsheet.ExcelFile
-                    If Microsoft.VisualBasic.Right(strArq, 1) = "x" Then
+                    If LCase(Microsoft.VisualBasic.Right(strArq, 1)) = "x" Then
                         efmOrigem.LoadXlsx(strArq, XlsxOptions.PreserveMakeCopy)
                     Else
                         efmOrigem.LoadXls(strArq)
@@ -889,7 +889,7 @@ Public Class frmImportacaoContabAntigo
                             rs.MoveNext()
                         Loop
 
-                        If Microsoft.VisualBasic.Right(strArq, 1) = "x" Then
+                        If LCase(Microsoft.VisualBasic.Right(strArq, 1)) = "x" Then
                             efmOrigem.SaveXlsx(strArq)
                         Else
                             efmOrigem.SaveXls(strArq)
@@ -1187,7 +1187,7 @@ Public Class frmImportacaoContabAntigo
         Dim sw As New System.IO.StreamWriter(strArqLog, True, System.Text.Encoding.Default)
 
 
-        If Microsoft.VisualBasic.Right(strArq, 1) = "x" Then
+        If LCase(Microsoft.VisualBasic.Right(strArq, 1)) = "x" Then
             efmOrigem.LoadXlsx(strArq, XlsxOptions.PreserveMakeCopy)
         Else
             efmOrigem.LoadXls(strArq)

@@ -65,7 +65,7 @@ Public Class frmImportacaoPlanilhaLancto
 
         Dim planilha As New ExcelFile
         Try
-            If Microsoft.VisualBasic.Right(Me.txtNomeArquivo.Text, 1) = "x" Then
+            If LCase(Microsoft.VisualBasic.Right(Me.txtNomeArquivo.Text, 1)) = "x" Then
                 planilha.LoadXlsx(Me.txtNomeArquivo.Text, XlsxOptions.None)
             Else
                 planilha.LoadXls(Me.txtNomeArquivo.Text)

@@ -83,7 +83,7 @@ Public Class frmTeste
 
         Dim ef As New GemBox.Spreadsheet.ExcelFile
 
-        If Strings.Right(arquivo, 1) = "x" Then
+        If LCase(Strings.Right(arquivo, 1)) = "x" Then
             ef.LoadXlsx(arquivo, XlsxOptions.None)
         Else
             ef.LoadXls(arquivo)

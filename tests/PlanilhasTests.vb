@@ -249,6 +249,14 @@ Public Class PlanilhasTests
             Assert.Equal("6105.1.00.00.00.0.001 23 28|6101.1.00.00.00.0.001 20 " & CStr(Valor("select id from `" & pc & "`.plano_contas where conta='6101.1.00.00.00.0.009'")),
                          CStr(Valor("select group_concat(concat_ws(' ', conta_impressao, id_conta_debito, id_conta_credito) order by descricao_transferencia separator '|') from `" & pc & "`.transferencia_atividade")))
             Assert.Equal("22 6105.1 6X05.1", CStr(Valor("select concat_ws(' ', id_conta_adm, conta_adm, conta_lancto) from `" & pc & "`.transferencia_atv_soma")))
+
+            ' Um arquivo que não abre como planilha deixa as transferências como estavam.
+            Dim quebrada = Path.Combine(Path.GetDirectoryName(transf), "quebrada.xlsx")
+            File.WriteAllText(quebrada, "não é planilha")
+            Dialogos.Responder(quebrada)
+            frm.btPesqArquivo.PerformClick()
+            Assert.ThrowsAny(Of Exception)(Sub() frm.btImportar.PerformClick())
+            Assert.Equal("2 1", CStr(Valor("select concat((select count(*) from `" & pc & "`.transferencia_atividade), ' ', (select count(*) from `" & pc & "`.transferencia_atv_soma))")))
         Finally
             ExecutarSql("delete from `" & pc & "`.plano_contas_referencial where id like 'PLN.%'")
             ExecutarSql("update `" & pc & "`.plano_contas set id_pc_antigo=null where id=7")
