@@ -8,11 +8,12 @@ Public Class frmLanctoSimples
     End Sub
 
     Private Sub btNovo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btNovo.Click
-        ' With "Manter Hist." checked, only the entry codes and the list are cleared. Date, type,
-        ' batch and the line editor carry over into the new entry. Otherwise LimparForm clears the
-        ' whole form.
+        ' With "Manter Hist." checked, only the entry codes, the editor's detail id and the list
+        ' are cleared. Date, type, batch and the line editor carry over into the new entry.
+        ' Otherwise LimparForm clears the whole form.
         If Me.chkManterHistorico.Checked Then
             Me.txtCodigo.Text = ""
+            Me.txtCodigoDet.Text = ""
             Me.txtCodigoPesquisa.Text = ""
             Me.txtCodigoPrincipal.Text = ""
             Me.lvLancto.Items.Clear()
@@ -834,7 +835,7 @@ Public Class frmLanctoSimples
         sql = "insert into diario (data,tipo,partida,anomes,id_ficha,id_lote,id_string_lote,descricao_lote,conciliado,obs,id_origem,descricao_origem,string_origem,id_usuario,nome_usuario,data_hora_usuario) "
         sql = sql & "(select " & _
             "'" & Format(dataLancto, "yyyy-MM-dd") & "'," & _
-            "tipo,partida,anomes,id_ficha,id_lote,id_string_lote,descricao_lote,conciliado,obs," & _
+            "tipo,partida," & Format(dataLancto, "yyyyMM") & ",id_ficha,id_lote,id_string_lote,descricao_lote,conciliado,obs," & _
             "id_origem,descricao_origem,string_origem," & _
             "" & usuario.id & ",'" & TextoSql(usuario.nome) & "','" & Format(GetDataHoraMySQL(), "yyyy-MM-dd HH:mm:ss") & "'" & _
             " from diario where id=" & Me.txtCodigoPrincipal.Text & ")"

@@ -50,6 +50,20 @@ Public Class LancamentosTests
         Assert.Equal("", frm.txtCodigoLote.Text)
         Assert.True(frm.btSalvar.Enabled)
 
+        ' Manter Hist.: a linha levada ao editor e incluída depois de Novo é uma linha nova do
+        ' lançamento novo; o achado fica com as três.
+        frm.lvLancto.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(3).Text = "D").Selected = True
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.lvLancto, New Object() {EventArgs.Empty})
+        frm.chkManterHistorico.Checked = True
+        frm.btNovo.PerformClick()
+        frm.txtValorDebito.Text = "1.234,56"
+        frm.btAddLancto.PerformClick()
+        AddLinha(frm, "6101.1.00.00.00.0.001", "0,00", "1.234,56")
+        frm.btSalvar.PerformClick()
+        Assert.Equal("Confirmação salvar: Registro salvo com sucesso.", Dialogos.UltimaMensagem)
+        Assert.Equal("3", Valor("SELECT COUNT(*) FROM diario_det WHERE id_diario=?", id))
+        frm.Localizar(id)
+
         ' Excluído, as linhas vão com o cabeçalho.
         frm.btExcluir.PerformClick()
         Assert.Equal("Confirmação: Registro excluído com sucesso.", Dialogos.UltimaMensagem)
