@@ -113,17 +113,17 @@ Public Class frmMySqlBackUp
             Case rbBancoBackup.Checked : strNomeArquivo = openDialog.SelectedPath & "\" & UCase(strBD_PlanoContas) & " " & Format(Now, "yyyyMMdd HHmmss") & ".sql"
         End Select
 
-        ' The password follows -p with no space, because mysqldump treats "-p value" as a prompt
-        ' for the password plus a separate database name.
+        ' The password is given as --password=value, so an empty value does not make mysqldump
+        ' prompt for a password.
         comandoSistema = """" & My.Application.Info.DirectoryPath & "\mysqldump.exe"" " & _
                          IIf(chkSkipExtentedInsert.Checked, "--skip-extended-insert", "") & _
                          " -h " & ArgumentoSeguro(classPrincipal.mySqlHostName) & " -P " & ArgumentoSeguro(classPrincipal.mySqlPort) & " -u " & _
-                         ArgumentoSeguro(classPrincipal.mySqlUserName) & " -p" & ArgumentoSeguro(classPrincipal.mySqlPassWord) & " "
+                         ArgumentoSeguro(classPrincipal.mySqlUserName) & " --password=" & ArgumentoSeguro(classPrincipal.mySqlPassWord) & " "
 
         Select Case True
-            Case rbBancoEmpresa.Checked : comandoSistema = comandoSistema & ArgumentoSeguro(UCase(classPrincipal.strBancoDados)) & " "
-            Case rbBancoSistema.Checked : comandoSistema = comandoSistema & "NSS "
-            Case rbBancoBackup.Checked : comandoSistema = comandoSistema & ArgumentoSeguro(UCase(strBD_PlanoContas)) & " "
+            Case rbBancoEmpresa.Checked : comandoSistema = comandoSistema & ArgumentoSeguro(LCase(classPrincipal.strBancoDados)) & " "
+            Case rbBancoSistema.Checked : comandoSistema = comandoSistema & "nss "
+            Case rbBancoBackup.Checked : comandoSistema = comandoSistema & ArgumentoSeguro(LCase(strBD_PlanoContas)) & " "
         End Select
 
         For i = 0 To listTabelas.CheckedItems.Count - 1
@@ -136,11 +136,22 @@ Public Class frmMySqlBackUp
         comandoSistema = comandoSistema & " --skip-lock-tables" & _
                                           " --result-file=" & ArgumentoSeguro(strNomeArquivo)
 
-        ' Wait is True with timeout -1, so this blocks until mysqldump exits, and the wait form
-        ' stays open until then.
-        Shell(comandoSistema, AppWinStyle.Hide, True, -1)
+        ' This blocks until mysqldump exits, and the wait form stays open until then.
+        Dim codigoSaida As Integer
+        Dim infoProcesso As New System.Diagnostics.ProcessStartInfo(My.Application.Info.DirectoryPath & "\mysqldump.exe", comandoSistema.Substring(comandoSistema.IndexOf(""" ") + 2))
+        infoProcesso.UseShellExecute = False
+        infoProcesso.CreateNoWindow = True
+        Using processo As System.Diagnostics.Process = System.Diagnostics.Process.Start(infoProcesso)
+            processo.WaitForExit()
+            codigoSaida = processo.ExitCode
+        End Using
 
         frmAguarde.Close()
+
+        If codigoSaida <> 0 Then
+            MsgBox("Falha ao realizar o back-up do banco de dados.", MsgBoxStyle.Exclamation, Nothing)
+            Exit Sub
+        End If
 
         MsgBox("Back-up realizado com sucesso!", MsgBoxStyle.Information, Nothing)
     End Sub

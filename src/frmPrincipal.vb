@@ -186,7 +186,7 @@ Public Class frmPrincipal
 
                     strFilename = UCase(Replace(strBD_PlanoContas, "|", "")) & " " & Format(Now(), "yyyyMMdd HHmmss") & ".sql"
                     strFilenameZipped = UCase(Replace(strBD_PlanoContas, "|", "")) & " " & Format(Now(), "yyyyMMdd HHmmss") & ".dds"
-                    strComando = """" & My.Application.Info.DirectoryPath & "\mysqldump.exe"" -h " & mySqlHostName & " -P " & mySqlPort & " -u """ & mySqlUserName & """ -p""" & mySqlPassWord & """ -R " & strBD_PlanoContas & " --skip-lock-tables --databases " & strBD_PlanoContas & " --result-file=""" & strLocalPath & "\" & strFilename & """"
+                    strComando = """" & My.Application.Info.DirectoryPath & "\mysqldump.exe"" -h " & mySqlHostName & " -P " & mySqlPort & " -u """ & mySqlUserName & """ --password=""" & mySqlPassWord & """ -R " & strBD_PlanoContas & " --skip-lock-tables --databases " & strBD_PlanoContas & " --result-file=""" & strLocalPath & "\" & strFilename & """"
 
                     Shell(strComando, AppWinStyle.Hide, True, -1)
                     CompactarArquivos(strLocalPath & "\" & strFilename, strLocalPath & "\" & strFilenameZipped)
@@ -212,7 +212,7 @@ Public Class frmPrincipal
                 If Not BackupExiste(strBancoDados, Now()) Then
                     strFilename = UCase(Replace(strBancoDados, "|", "")) & " " & Format(Now(), "yyyyMMdd HHmmss") & ".sql"
                     strFilenameZipped = UCase(Replace(strBancoDados, "|", "")) & " " & Format(Now(), "yyyyMMdd HHmmss") & ".dds"
-                    strComando = """" & My.Application.Info.DirectoryPath & "\mysqldump.exe"" -h " & mySqlHostName & " -P " & mySqlPort & " -u """ & mySqlUserName & """ -p""" & mySqlPassWord & """ -R " & strBancoDados & " --skip-lock-tables --databases " & strBancoDados & " --result-file=""" & strLocalPath & "\" & strFilename & """"
+                    strComando = """" & My.Application.Info.DirectoryPath & "\mysqldump.exe"" -h " & mySqlHostName & " -P " & mySqlPort & " -u """ & mySqlUserName & """ --password=""" & mySqlPassWord & """ -R " & strBancoDados & " --skip-lock-tables --databases " & strBancoDados & " --result-file=""" & strLocalPath & "\" & strFilename & """"
 
                     Shell(strComando, AppWinStyle.Hide, True, -1)
                     CompactarArquivos(strLocalPath & "\" & strFilename, strLocalPath & "\" & strFilenameZipped)

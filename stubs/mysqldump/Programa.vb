@@ -3,8 +3,7 @@
 ' frmMySqlRestore). Este código gera os dois executáveis (stubs/mysqldump e stubs/mysql): cada um
 ' entrega os mesmos argumentos, a entrada padrão e o ambiente (MYSQL_PWD) ao cliente do MariaDB
 ' instalado (mariadb-dump ou mariadb) e devolve o código de saída dele. Como o mysqldump.exe no
-' Windows, aceita o caminho de --result-file com "\"; e "-p" sem nada ("-p""" com a senha vazia)
-' vale como senha vazia, em vez de pedir a senha no terminal.
+' Windows, aceita o caminho de --result-file com "\".
 Module Programa
 
     Function Main(ByVal args As String()) As Integer
@@ -13,7 +12,6 @@ Module Programa
         Dim strArgumentos As String = ""
         For Each strArg As String In args
             If strArg.StartsWith("--result-file=") Then strArg = strArg.Replace("\", IO.Path.DirectorySeparatorChar)
-            If strArg = "-p" Then strArg = "--password="
             strArgumentos &= " " & Aspas(strArg)
         Next
         Try
