@@ -58,11 +58,13 @@ Public Class frmMySqlConfig
                 'Exclusão do registro
                 Dim RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(keyValue & "conexoes", True)
                 RegKey.DeleteValue(cmbConexoes.SelectedItem)
+                RegKey.Close()
                 RegKey = My.Computer.Registry.CurrentUser.OpenSubKey(keyValue & "conexoes\detalhes", True)
                 RegKey.DeleteValue(cmbConexoes.SelectedItem & ";Host")
                 RegKey.DeleteValue(cmbConexoes.SelectedItem & ";User")
                 RegKey.DeleteValue(cmbConexoes.SelectedItem & ";Pass")
                 RegKey.DeleteValue(cmbConexoes.SelectedItem & ";Port")
+                RegKey.Close()
 
                 ' Reloading clears the selection to -1, which the selection handler ignores, so
                 ' the boxes have to be cleared by hand below.
@@ -130,6 +132,7 @@ Public Class frmMySqlConfig
             For Each nada As String In regkey.GetValueNames
                 cmbConexoes.Items.Add(nada)
             Next
+            regkey.Close()
 
         End If
 
@@ -208,11 +211,13 @@ Public Class frmMySqlConfig
         'Exclusão do registro
         Dim RegKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(keyValue & "conexoes", True)
         RegKey.DeleteValue(pNomeAnterior)
+        RegKey.Close()
         RegKey = My.Computer.Registry.CurrentUser.OpenSubKey(keyValue & "conexoes\detalhes", True)
         RegKey.DeleteValue(pNomeAnterior & ";Host")
         RegKey.DeleteValue(pNomeAnterior & ";User")
         RegKey.DeleteValue(pNomeAnterior & ";Pass")
         RegKey.DeleteValue(pNomeAnterior & ";Port")
+        RegKey.Close()
 
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\" & keyValue & "conexoes", pNomeNovo, "", Microsoft.Win32.RegistryValueKind.String)
 
