@@ -21,6 +21,7 @@ Public Class frmPesquisarContaSPED
                 lblPlanoRefNaoEncontrado.Visible = True
                 btAttPlanoRef.Visible = True
             End If
+            Rst.Close()
         End If
 
 
