@@ -288,6 +288,11 @@ Public Class frmBalancete
         If chkGrau7.Checked Then strGrau &= "7" : grauMax = 7
         ' The trailing comma exists only when grade 7 is unchecked.
         If Strings.Right(strGrau, 1) = "," Then strGrau = Strings.Left(strGrau, strGrau.Length - 1)
+        If Strings.Right(strGrau, 1) = "(" Then
+            MsgBox("Selecione ao menos um grau de conta!", MsgBoxStyle.Exclamation)
+            formAguarde.Close()
+            Exit Sub
+        End If
         strGrau &= ")"
 
         ' temDiferenca = -1 marks an active account filter, so the debit/credit mismatch is never

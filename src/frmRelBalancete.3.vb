@@ -159,7 +159,7 @@ Partial Public Class frmRelBalancete
 
         ' For example, a range of 01/2024 to 03/2024 sums anomes 202401 through 202403 per
         ' account.
-        SQL = "select id_conta,sum(debito) debito,sum(credito) credito,imprimir,tipo,conta_formatada,conta_impressao,descricao_conta,grau,saldo_anterior,saldo_atual,imprimir from saldo_bmp where anomes>=" & Format(dtpAcumuladoInicial.Value, "yyyyMM") & " and anomes<=" & Format(dtpAcumuladoFinal.Value, "yyyyMM") & " and tipo='" & VPT & "'"
+        SQL = "select id_conta,sum(debito) debito,sum(credito) credito,max(imprimir) imprimir,max(tipo) tipo,max(conta_formatada) conta_formatada,max(conta_impressao) conta_impressao,max(descricao_conta) descricao_conta,max(grau) grau,substring_index(group_concat(saldo_anterior order by anomes),',',1)+0 saldo_anterior,substring_index(group_concat(saldo_atual order by anomes desc),',',1)+0 saldo_atual,max(imprimir) imprimir from saldo_bmp where anomes>=" & Format(dtpAcumuladoInicial.Value, "yyyyMM") & " and anomes<=" & Format(dtpAcumuladoFinal.Value, "yyyyMM") & " and tipo='" & VPT & "'"
         SQL = SQL & " group by id_conta"
         If classMySQL.Consultar(SQL, rst) Then
             If rst.RecordCount > 0 Then
@@ -296,6 +296,11 @@ Partial Public Class frmRelBalancete
         If Strings.Right(filtro_conta, 1) = "," Then
             filtro_conta = Strings.Left(filtro_conta, filtro_conta.Length - 1)
         End If
+        If Strings.Right(filtro_conta, 1) = "(" Then
+            MsgBox("Selecione ao menos um grau de conta!", MsgBoxStyle.Exclamation)
+            frm.Close()
+            Exit Sub
+        End If
         filtro_conta = filtro_conta & ")"
 
         If chkConta.Checked Then
@@ -402,12 +407,15 @@ Partial Public Class frmRelBalancete
                     frmRPT.Show(Me)
                 Else
                     MsgBox("O arquivo `relBMP.rpt` não foi encontrado!", MsgBoxStyle.Exclamation)
+                    cryRpt.Dispose()
                 End If
             Else
                 MsgBox("Sem registros para imprimir!", MsgBoxStyle.Exclamation)
+                cryRpt.Dispose()
             End If
         Else
             MsgBox("Ocorreu um erro ao imprimir!", MsgBoxStyle.Critical)
+            cryRpt.Dispose()
         End If
 
         frm.Close()

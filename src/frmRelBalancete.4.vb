@@ -81,6 +81,11 @@ Partial Public Class frmRelBalancete
         ' Grade 7 is appended without a comma, so a trailing comma exists only when grade 7 is
         ' unchecked. With grades 1 and 3 checked the result is " and  grau IN (1,3)".
         If Strings.Right(strGrau, 1) = "," Then strGrau = Strings.Left(strGrau, strGrau.Length - 1)
+        If Strings.Right(strGrau, 1) = "(" Then
+            MsgBox("Selecione ao menos um grau de conta!", MsgBoxStyle.Exclamation)
+            f.Close()
+            Exit Sub
+        End If
         strGrau &= ")"
 
         'valida se foi digitada alguma conta
@@ -406,6 +411,11 @@ Partial Public Class frmRelBalancete
             nivel = 7
         End If
         If Strings.Right(strGrau, 1) = "," Then strGrau = Strings.Left(strGrau, strGrau.Length - 1)
+        If Strings.Right(strGrau, 1) = "(" Then
+            MsgBox("Selecione ao menos um grau de conta!", MsgBoxStyle.Exclamation)
+            f.Close()
+            Exit Sub
+        End If
         strGrau &= ")"
 
 

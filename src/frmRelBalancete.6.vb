@@ -62,6 +62,10 @@ Partial Public Class frmRelBalancete
         If Microsoft.VisualBasic.Right(SQLGrau, 1) = "," Then
             SQLGrau = Microsoft.VisualBasic.Left(SQLGrau, SQLGrau.Length - 1)
         End If
+        If Microsoft.VisualBasic.Right(SQLGrau, 1) = "(" Then
+            MsgBox("Selecione ao menos um grau de conta!", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         SQLGrau &= ")"
 
         If chkConta.Checked Then
