@@ -65,7 +65,7 @@ Partial Public Class frmRelBalancete
 
         ' anomes is compared as a yyyyMM number and the range is inclusive. A range crossing a
         ' year, such as 202311 to 202402, also takes in any 202313 rows.
-        strSQL = "SELECT id_conta,sum(debito) debito,sum(credito) credito,imprimir,tipo,conta_formatada,conta_impressao,descricao_conta,grau,saldo_anterior,saldo_atual,imprimir FROM saldo_bmp WHERE anomes>=" & Format(dtpAcumuladoInicial.Value, "yyyyMM") & " AND anomes<=" & Format(dtpAcumuladoFinal.Value, "yyyyMM") & " AND tipo='" & strTipo & "'"
+        strSQL = "SELECT id_conta,sum(debito) debito,sum(credito) credito,MAX(imprimir) imprimir,MAX(tipo) tipo,MAX(conta_formatada) conta_formatada,MAX(conta_impressao) conta_impressao,MAX(descricao_conta) descricao_conta,MAX(grau) grau,SUBSTRING_INDEX(GROUP_CONCAT(saldo_anterior ORDER BY anomes SEPARATOR '|'),'|',1)+0 saldo_anterior,SUBSTRING_INDEX(GROUP_CONCAT(saldo_atual ORDER BY anomes DESC SEPARATOR '|'),'|',1)+0 saldo_atual,MAX(imprimir) imprimir FROM saldo_bmp WHERE anomes>=" & Format(dtpAcumuladoInicial.Value, "yyyyMM") & " AND anomes<=" & Format(dtpAcumuladoFinal.Value, "yyyyMM") & " AND tipo='" & strTipo & "'"
         strSQL &= " GROUP BY id_conta"
         If classMySQL.Consultar(strSQL, rsTMP, True) Then
             If rsTMP.RecordCount > 0 Then
@@ -192,6 +192,10 @@ Partial Public Class frmRelBalancete
         ' Only grau 7 adds no comma, so the last comma is trimmed. For example, levels 1 and 3
         ' give " AND  grau IN (1,3)".
         If Strings.Right(strHAVING, 1) = "," Then strHAVING = Strings.Left(strHAVING, strHAVING.Length - 1)
+        If Strings.Right(strHAVING, 1) = "(" Then
+            MsgBox("Selecione ao menos um grau de conta!", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         strHAVING &= ")"
         If chkConta.Checked Then
             If rbFaixa.Checked Then
@@ -342,6 +346,7 @@ Partial Public Class frmRelBalancete
             arquivo.Worksheets(0).Cells("E" & intLinha).Style.Font.Weight = ExcelFont.BoldWeight
             arquivo.Worksheets(0).Cells("E" & intLinha).Value = dblTotalCredito
             arquivo.Worksheets(0).Cells("E" & intLinha).Style.NumberFormat = "#,##0.00"
+            rsTMP.Close()
         End If
 
         Try
