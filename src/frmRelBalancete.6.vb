@@ -15,11 +15,9 @@ Partial Public Class frmRelBalancete
         Dim strAux As String = ""
         Dim strArquivo As String = ""
 
-        ' The dialog result is not checked. Only SelectedPath decides whether the export goes on,
-        ' and the dialog keeps the last chosen folder between calls.
-        fbd.ShowDialog(Me)
-
-        strArquivo = fbd.SelectedPath
+        ' Only a confirmed dialog gives the folder, so a cancel leaves the path empty even though
+        ' the dialog keeps the last chosen folder between calls.
+        If fbd.ShowDialog(Me) = DialogResult.OK Then strArquivo = fbd.SelectedPath
 
 
         Dim SQL As String
@@ -86,7 +84,7 @@ Partial Public Class frmRelBalancete
                 txtContaFinal.TextMaskFormat = MaskFormat.IncludeLiterals
             Else
                 If lvConta.Items.Count > 0 Then
-                    SQLConta &= " AND `r.conta_impressao` IN ("
+                    SQLConta &= " AND `conta_impressao` IN ("
                     Dim arrCodigo() As String
                     For Each item As ListViewItem In lvConta.Items
                         Dim strConta As String = ""
