@@ -36,7 +36,7 @@ Partial Public Class frmRelBalancete
                 txtCodigoConta.Text = Format(id, "00000")
                 txtDescricao.Text = Trim(rs.Fields("descricao").Value.ToString)
                 For Each item As ListViewItem In lvConta.Items
-                    If CDbl(item.SubItems(0).Text) = CDbl(txtConta.Text) Then item.Remove()
+                    If item.SubItems(0).Text = txtCodigoConta.Text Then item.Remove()
                 Next
                 ' Focus moves to the add button so a following Enter adds the account to the list.
                 btADDConta.Focus()
@@ -96,6 +96,7 @@ Partial Public Class frmRelBalancete
             txtConta.TextMaskFormat = Windows.Forms.MaskFormat.IncludePromptAndLiterals
             LocalizarConta(getIDConta(txtConta.Text, True))
         End If
+        txtConta.TextMaskFormat = Windows.Forms.MaskFormat.IncludePromptAndLiterals
     End Sub
 #End Region
 
