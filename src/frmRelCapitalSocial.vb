@@ -35,7 +35,7 @@ Public Class frmRelCapitalSocial
         stComando = stComando & "nf.zona as zona,"
         stComando = stComando & "nf.livro as livro, "
         stComando = stComando & "nf.conta as conta, "
-        stComando = stComando & "unida.data_ligacao, unidb.data_ligacao as data_ligacao, "
+        stComando = stComando & "COALESCE(unida.data_ligacao, unidb.data_ligacao) as data_ligacao, "
         stComando = stComando & "nf.mesano mesano, "
         stComando = stComando & "nf.datavenc data_vencimento, "
         stComando = stComando & "nf.datapag data_pagamento, "
