@@ -47,94 +47,97 @@ Public Class frmRelDiario
         ' This lets the wait form paint before the query blocks the UI thread.
         Application.DoEvents()
 
-        Dim strSQL As String = ""
-        strSQL &= "select *,IF(deb_cred='D',valor,0) AS debito,IF(deb_cred='C',valor,0) AS credito, tipo as reg_soc_fiscal  from diario,diario_det where data between '" & Format(dtpInicial.Value, "yyyy-MM-dd") & "' and '" & Format(dtpFinal.Value, "yyyy-MM-dd") & "' AND diario.id=diario_det.id_diario "
+        Try
+            Dim strSQL As String = ""
+            strSQL &= "select *,IF(deb_cred='D',valor,0) AS debito,IF(deb_cred='C',valor,0) AS credito, tipo as reg_soc_fiscal  from diario,diario_det where data between '" & Format(dtpInicial.Value, "yyyy-MM-dd") & "' and '" & Format(dtpFinal.Value, "yyyy-MM-dd") & "' AND diario.id=diario_det.id_diario "
 
-        If chkTipoLancto.Checked = True Then
-            If rbRegulatorio.Checked = True Or rbSocietario.Checked = True Or rbFiscal.Checked = True Or rbFiscal2.Checked = True Then
-                strSQL &= "AND `diario`.`tipo` IN ("
+            If chkTipoLancto.Checked = True Then
+                If rbRegulatorio.Checked = True Or rbSocietario.Checked = True Or rbFiscal.Checked = True Or rbFiscal2.Checked = True Then
+                    strSQL &= "AND `diario`.`tipo` IN ("
 
-                If rbFiscal.Checked = True Then strSQL &= "'F', "
-                If rbSocietario.Checked = True Then strSQL &= "'S', "
-                If rbRegulatorio.Checked = True Then strSQL &= "'R', "
-                If rbFiscal2.Checked = True Then strSQL &= "'2', "
-                ' This drops the trailing ", " from the last type. The check above makes sure at
-                ' least one box is ticked, so it never cuts into "IN (".
-                strSQL = Microsoft.VisualBasic.Left(strSQL, strSQL.Length - 2)
+                    If rbFiscal.Checked = True Then strSQL &= "'F', "
+                    If rbSocietario.Checked = True Then strSQL &= "'S', "
+                    If rbRegulatorio.Checked = True Then strSQL &= "'R', "
+                    If rbFiscal2.Checked = True Then strSQL &= "'2', "
+                    ' This drops the trailing ", " from the last type. The check above makes sure at
+                    ' least one box is ticked, so it never cuts into "IN (".
+                    strSQL = Microsoft.VisualBasic.Left(strSQL, strSQL.Length - 2)
 
-                strSQL &= ") "
+                    strSQL &= ") "
+                End If
             End If
-        End If
 
-        If txtCodigoLote.Text.Length > 0 Then
-            ' Val reads only the leading digits, so text that is not numeric filters on id_lote=0.
-            strSQL &= " and id_lote=" & Val(txtCodigoLote.Text)
-        End If
+            If txtCodigoLote.Text.Length > 0 Then
+                ' Val reads only the leading digits, so text that is not numeric filters on id_lote=0.
+                strSQL &= " and id_lote=" & Val(txtCodigoLote.Text)
+            End If
 
-        strSQL &= " order by data"
+            strSQL &= " order by data"
 
-        Dim rsT As New Recordset
-        Dim rptPrinc As New ReportDocument
+            Dim rsT As New Recordset
+            Dim rptPrinc As New ReportDocument
 
-        Dim strRelatorio As String
-        Dim strLivro As String = ""
-        Dim dblPagina As Double = 0
+            Dim strRelatorio As String
+            Dim strLivro As String = ""
+            Dim dblPagina As Double = 0
 
-        If cmbModelo.SelectedIndex = 0 Then
-            strRelatorio = "\Rel\relDiarioPaisagem.rpt"
-        Else
-            strRelatorio = "\Rel\relDiarioRetrato.rpt"
-        End If
+            If cmbModelo.SelectedIndex = 0 Then
+                strRelatorio = "\Rel\relDiarioPaisagem.rpt"
+            Else
+                strRelatorio = "\Rel\relDiarioRetrato.rpt"
+            End If
 
-        Dim strPaginaFolha As String = "Página"
-        If chkFolha.Checked Then strPaginaFolha = "Folha"
+            Dim strPaginaFolha As String = "Página"
+            If chkFolha.Checked Then strPaginaFolha = "Folha"
 
-        If txtLivro.Text.Length > 0 Then
-            ' The book number is padded to five digits, so 12 becomes "00012". Text that is not
-            ' numeric makes CDbl throw.
-            strLivro = " - Livro: " & Format(CDbl(txtLivro.Text), "00000")
-        End If
+            If txtLivro.Text.Length > 0 Then
+                ' The book number is padded to five digits, so 12 becomes "00012". Text that is not
+                ' numeric makes CDbl throw.
+                strLivro = " - Livro: " & Format(CDbl(txtLivro.Text), "00000")
+            End If
 
-        If txtPagina.Text.Length > 0 Then
-            ' Text that is not numeric makes CDbl throw. If the field is empty, the page number is
-            ' 0.
-            dblPagina = CDbl(txtPagina.Text)
-        End If
+            If txtPagina.Text.Length > 0 Then
+                ' Text that is not numeric makes CDbl throw. If the field is empty, the page number is
+                ' 0.
+                dblPagina = CDbl(txtPagina.Text)
+            End If
 
-        'Imprime Diário
-        If classMySQL.Consultar(strSQL, rsT, True) Then
-            If rsT.RecordCount > 0 Then
-                If File.Exists(My.Application.Info.DirectoryPath & strRelatorio) Then
+            'Imprime Diário
+            If classMySQL.Consultar(strSQL, rsT, True) Then
+                If rsT.RecordCount > 0 Then
+                    If File.Exists(My.Application.Info.DirectoryPath & strRelatorio) Then
 
-                    rptPrinc.Load(My.Application.Info.DirectoryPath & strRelatorio)
-                    rptPrinc.SetDataSource(rsT)
-                    ' Both the landscape and portrait .rpt files must contain a subreport with
-                    ' exactly this name.
-                    rptPrinc.Subreports("cab_retrato.rpt").SetDataSource(classPrincipal.GetCabecalhoRelatorio("Diário Geral", _
-                        "Período de: " & Format(Me.dtpInicial.Value, "dd/MM/yyyy") & " à " & Format(Me.dtpFinal.Value, "dd/MM/yyyy") & strLivro, _
-                        "Razão"))
-                    ' The report expects 1 or 0 here, not a Boolean.
-                    rptPrinc.SetParameterValue("pZebrado", IIf(chkZebrado.Checked = True, 1, 0))
-                    rptPrinc.SetParameterValue("pNrPagina", dblPagina)
-                    rptPrinc.SetParameterValue("pPaginaFolha", strPaginaFolha)
+                        rptPrinc.Load(My.Application.Info.DirectoryPath & strRelatorio)
+                        rptPrinc.SetDataSource(rsT)
+                        ' Both the landscape and portrait .rpt files must contain a subreport with
+                        ' exactly this name.
+                        rptPrinc.Subreports("cab_retrato.rpt").SetDataSource(classPrincipal.GetCabecalhoRelatorio("Diário Geral", _
+                            "Período de: " & Format(Me.dtpInicial.Value, "dd/MM/yyyy") & " à " & Format(Me.dtpFinal.Value, "dd/MM/yyyy") & strLivro, _
+                            "Razão"))
+                        ' The report expects 1 or 0 here, not a Boolean.
+                        rptPrinc.SetParameterValue("pZebrado", IIf(chkZebrado.Checked = True, 1, 0))
+                        rptPrinc.SetParameterValue("pNrPagina", dblPagina)
+                        rptPrinc.SetParameterValue("pPaginaFolha", strPaginaFolha)
 
-                    Dim Visualizar As New Apoio.UI.frmRelatorio()
-                    Visualizar.cryRpt = rptPrinc
-                    Visualizar.Show(Me)
+                        Dim Visualizar As New Apoio.UI.frmRelatorio()
+                        Visualizar.cryRpt = rptPrinc
+                        Visualizar.Show(Me)
 
+                    Else
+                        MsgBox("O arquivo `relDiario.rpt` não foi encontrado!", MsgBoxStyle.Exclamation)
+                    End If
                 Else
-                    MsgBox("O arquivo `relDiario.rpt` não foi encontrado!", MsgBoxStyle.Exclamation)
+                    MsgBox("Sem registros para imprimir!", MsgBoxStyle.Exclamation)
                 End If
             Else
-                MsgBox("Sem registros para imprimir!", MsgBoxStyle.Exclamation)
+                MsgBox("Ocorreu um erro ao imprimir!", MsgBoxStyle.Critical)
             End If
-        Else
-            MsgBox("Ocorreu um erro ao imprimir!", MsgBoxStyle.Critical)
-        End If
 
-        ' This runs after every message branch, so the wait form closes whether or not rows were
-        ' found.
-        frmAguarde.Close()
+            ' This runs after every message branch, so the wait form closes whether or not rows were
+            ' found.
+        Finally
+            frmAguarde.Close()
+        End Try
 
     End Sub
 
@@ -203,7 +206,7 @@ Public Class frmRelDiario
 
         If classMySQL.Consultar(strSQL, rsT, True) Then
             If rsT.RecordCount > 0 Then
-                txtCodigoLote.Text = Format(rsT.Fields("id").Value, "0000")
+                txtCodigoLote.Text = Format(rsT.Fields("id").Value, "00000")
                 txtDescricaoLote.Text = rsT.Fields("descricao").Value
                 txtCodigoStringLote.Text = rsT.Fields("id_string").Value.ToString
             End If
