@@ -14,14 +14,15 @@ Public Class frmRelErro
         Dim li As New ListViewItem
 
         lvErro.Items.Clear()
-        sSQL = "select * from erro where data between '" & Format(txtDataInicial.Value, "yyyy-MM-dd") & "' and '" & Format(txtDataFinal.Value, "yyyy-MM-dd") & "'"
+        sSQL = "select * from erro where data >= '" & Format(txtDataInicial.Value, "yyyy-MM-dd") & "' and data < '" & Format(DateAdd("d", 1, txtDataFinal.Value), "yyyy-MM-dd") & "'"
         sSQL = sSQL & " order by id desc, data desc"
         If Not classMySQL.Consultar(sSQL, rs, True) Then Exit Sub
 
         If rs.RecordCount > 0 Then
             Do While Not rs.EOF
-                ' An exception here abandons the remaining columns of this row, but the row
-                ' already added stays in the list.
+                ' An exception here abandons the remaining columns of this row, and the row
+                ' already added is removed from the list.
+                li = Nothing
                 Try
                     ' Image index 0 marks an open error and 1 a resolved one, matching the order
                     ' of the images in imgList.
@@ -42,13 +43,14 @@ Public Class frmRelErro
                     li.SubItems.Add(rs.Fields("mac_address").Value & "")
                     li.SubItems.Add(rs.Fields("versao").Value & "")
                 Catch ex As Exception
+                    If li IsNot Nothing Then li.Remove()
                 End Try
 
                 rs.MoveNext()
             Loop
-            lblStatus.Text = rs.RecordCount & " Objeto(s)"
-            rs.Close()
         End If
+        lblStatus.Text = rs.RecordCount & " Objeto(s)"
+        rs.Close()
     End Sub
 
 
@@ -130,6 +132,7 @@ Public Class frmRelErro
                     txtOBS.Text = rs.Fields("resolvido_obs").Value & ""
                 End If
             End If
+            rs.Close()
         Else
             btAnalise.Enabled = False
         End If

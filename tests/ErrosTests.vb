@@ -22,6 +22,8 @@ Public Class ErrosTests
         Assert.False(Modulos.classMySQL.Executar("UPDATE tabela_inexistente SET x = 1", True, False))
 
         Dim frm = AbrirPeloMenu(Of frmRelErro)(principal.ErrosToolStripMenuItem)
+        ' Até hoje: o erro de agora (data com hora) entra no último dia.
+        frm.txtDataFinal.Value = Date.Today
         frm.btPesquisar.PerformClick()
 
         Dim item = frm.lvErro.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(2).Text.Contains("tabela_inexistente"))
