@@ -39,11 +39,11 @@ Public Class frmRelErroDetalhe
                 ' Index order must match the designer items: 0 Descrição, 1 SQL, 2 Form.
                 ' Reordering those items means changing these branches.
                 If cmbCampo.SelectedIndex = 0 Then
-                    txtInfo.Text = rs.Fields("descricao").Value
+                    txtInfo.Text = Convert.ToString(rs.Fields("descricao").Value)
                 ElseIf cmbCampo.SelectedIndex = 1 Then
-                    txtInfo.Text = rs.Fields("sql").Value
+                    txtInfo.Text = Convert.ToString(rs.Fields("sql").Value)
                 ElseIf cmbCampo.SelectedIndex = 2 Then
-                    txtInfo.Text = rs.Fields("form").Value
+                    txtInfo.Text = Convert.ToString(rs.Fields("form").Value)
                 End If
             End If
             rs.Close()
