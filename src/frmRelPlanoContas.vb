@@ -29,8 +29,8 @@ Public Class frmRelPlanoContas
 
         ' Dots are stripped on both sides and the values are compared as integers. For example,
         ' 1.01.02 gives 10102, and only digits from the field reach the SQL.
-        If txtContaInicial.Text.Length > 0 Then strSQL &= " CAST(REPLACE(conta,'.','') AS UNSIGNED)>=" & New String(Replace(txtContaInicial.Text, ".", "").Where(Function(c) Char.IsDigit(c)).ToArray()) & " and "
-        If txtContaFinal.Text.Length > 0 Then strSQL &= " CAST(REPLACE(conta,'.','') AS UNSIGNED)<=" & New String(Replace(txtContaFinal.Text, ".", "").Where(Function(c) Char.IsDigit(c)).ToArray()) & " and "
+        If txtContaInicial.Text.Length > 0 Then strSQL &= " CAST(REPLACE(conta,'.','') AS UNSIGNED)>=" & New String(Replace(txtContaInicial.Text, ".", "").Where(Function(c) Char.IsDigit(c)).ToArray()) & " AND "
+        If txtContaFinal.Text.Length > 0 Then strSQL &= " CAST(REPLACE(conta,'.','') AS UNSIGNED)<=" & New String(Replace(txtContaFinal.Text, ".", "").Where(Function(c) Char.IsDigit(c)).ToArray()) & " AND "
 
         txtContaInicial.TextMaskFormat = MaskFormat.IncludeLiterals
         txtContaFinal.TextMaskFormat = MaskFormat.IncludeLiterals

@@ -168,6 +168,15 @@ Public Class RelatoriosTests
         f.cmbAtivo.SelectedIndex = 2 ' inativas: nenhuma
         Assert.Null(Imprimir(f.btImprimir))
         Assert.EndsWith("Sem registros para imprimir!", Dialogos.UltimaMensagem)
+
+        ' Só a faixa de contas, sem outro filtro: as contas do ativo.
+        f.cmbAtivo.SelectedIndex = 0
+        f.cmbTipo.SelectedIndex = 0
+        f.txtContaInicial.Text = "1000.0.00.00.00.0.000"
+        f.txtContaFinal.Text = "1999.9.99.99.99.9.999"
+        rpt = Imprimir(f.btImprimir)
+        Assert.True(rpt IsNot Nothing, Dialogos.UltimaMensagem)
+        Assert.Equal(CInt(Valor("SELECT COUNT(*) FROM ctb.plano_contas WHERE conta LIKE '1%'")), rpt.Dados.Rows.Count)
     End Sub
 
     <Fact>
