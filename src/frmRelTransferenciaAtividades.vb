@@ -110,6 +110,7 @@ Public Class frmRelTransferenciaAtividades
                 ' Without this call the loop never reaches EOF.
                 mvarRecordsetTransf.MoveNext()
             End While
+            mvarRecordsetTransf.Close()
         End If
 
         ' MySQL assigns these columns left to right. Each percentage therefore divides by the
@@ -140,6 +141,7 @@ Public Class frmRelTransferenciaAtividades
                     mvarReport.Load(My.Application.Info.DirectoryPath & "\Rel\relTransferenciaAtividades.rpt")
                 Catch rptFile As Exception
                     MsgBox("O arquivo """"relTransferenciaAtividades.rpt"""" não foi localizado na pasta de relatórios! ", MsgBoxStyle.Critical)
+                    mvarReport.Dispose()
                     Exit Sub
                 End Try
 
@@ -154,9 +156,11 @@ Public Class frmRelTransferenciaAtividades
                 End With
             Else
                 MsgBox("Sem registros para imprimir!", MsgBoxStyle.Exclamation)
+                mvarReport.Dispose()
             End If
         Else
             MsgBox("Ocorreu um erro ao imprimir o documento!", MsgBoxStyle.Critical)
+            mvarReport.Dispose()
         End If
     End Sub
 End Class
