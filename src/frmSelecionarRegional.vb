@@ -63,19 +63,27 @@ Public Class frmSelecionarRegional
                    MsgBoxStyle.Exclamation)
             ' The button is disabled so the user has to pick a company again.
             btSelecionar.Enabled = False
+            If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
             Exit Sub
           End If
         Else
           MsgBox("Você não tem permissão para acessar a empresa selecionada!",
                  MsgBoxStyle.Exclamation)
           btSelecionar.Enabled = False
+          If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
           Exit Sub
         End If
+      Else
+        MsgBox("Você não tem permissão para acessar a empresa selecionada!",
+               MsgBoxStyle.Exclamation)
+        btSelecionar.Enabled = False
+        If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+        Exit Sub
       End If
 
     End If
 
-    If rs.State = 1 Then rs.Close()
+    If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
 
     'Busca os Dados da Empresa
     CarregaDadosEmpresa()
@@ -118,7 +126,9 @@ Public Class frmSelecionarRegional
              (Not Microsoft.VisualBasic.Right(rs("schema_name").Value, 6) = "_teste") Then
             ' The item text drops the prefix and its underscore. With prefix "ctb", "ctb_filial"
             ' becomes "FILIAL". Count - 1 ties each item to the logo just added.
-            imgListEmpresa.Images.Add(UCase(Mid(rs("schema_name").Value, Len(strPrefixoTabelas) + 2)), getLogoEmpresa(Mid(rs("schema_name").Value, Len(strPrefixoTabelas) + 2)))
+            Dim imgLogo As Image = getLogoEmpresa(Mid(rs("schema_name").Value, Len(strPrefixoTabelas) + 2))
+            If imgLogo Is Nothing Then imgLogo = New Bitmap(imgListEmpresa.ImageSize.Width, imgListEmpresa.ImageSize.Height)
+            imgListEmpresa.Images.Add(UCase(Mid(rs("schema_name").Value, Len(strPrefixoTabelas) + 2)), imgLogo)
             lvEmpresas.Items.Add(UCase(Mid(rs("schema_name").Value, Len(strPrefixoTabelas) + 2)), imgListEmpresa.Images.Count - 1)
           End If
 
@@ -128,6 +138,7 @@ Public Class frmSelecionarRegional
       End If
 
     End If
+    If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
 
 
     ' Selecting the first item raises SelectedIndexChanged, which enables btSelecionar. The
@@ -199,6 +210,7 @@ Public Class frmSelecionarRegional
       blnPlanoUnico = IIf(GetConfig("plano_contas.unico", Nothing, Nothing, "") = "S", True, False)
 
     End If
+    If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
 
   End Sub
 
@@ -221,6 +233,7 @@ Public Class frmSelecionarRegional
       Dim arrImagem As Byte() = rs("logotipo").Value
       ' The stream stays open for the life of the returned image.
       Dim msImagem As New MemoryStream(arrImagem)
+      If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
 
       Return Image.FromStream(msImagem)
 
