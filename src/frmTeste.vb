@@ -49,13 +49,13 @@ Public Class frmTeste
         If (classMySQL.Consultar(sql, rs) = True) Then
             If rs.RecordCount > 0 Then
                 Do While rs.EOF = False
+                    conta = RemoveZeroConta(rs("conta").Value)
+
                     sql = "update " & strBD_PlanoContas & ".plano_contas set "
                     sql &= "conta_impressao='" & IIf(conta <> "", conta, rs("conta").Value.ToString) & "'"
                     sql &= " where id=" & rs("id").Value
 
                     Call classMySQL.Executar(sql)
-
-                    conta = RemoveZeroConta(rs("conta").Value)
 
                     rs.MoveNext()
                 Loop
@@ -294,11 +294,11 @@ Public Class frmTeste
         Dim vCredito As Double = 0
         Dim vSaldoAtual As Double = 0
 
+        ef.LoadXlsx(txtOrigem.Text, XlsxOptions.None)
+
         'EXCLUI SALDO IMPORTADO POSTERIORMENTE
         Call classMySQL.Executar("truncate " & myConsulta & ".ctb_saldos_societario", True, True, 0)
 
-
-        ef.LoadXlsx(txtOrigem.Text, XlsxOptions.None)
 
         pgb.Minimum = 1
         pgb.Maximum = ef.Worksheets(0).Rows.Count
@@ -353,11 +353,11 @@ Public Class frmTeste
         Dim vCredito As Double = 0
         Dim idHeader As Double = 0
 
+        ef.LoadXlsx(txtOrigem.Text, XlsxOptions.None)
+
         'EXCLUI DIARIO IMPORTADO POSTERIORMENTE
         Call classMySQL.Executar("truncate " & myConsulta & ".ctb_diario_details")
         Call classMySQL.Executar("truncate " & myConsulta & ".ctb_diario_header")
-
-        ef.LoadXlsx(txtOrigem.Text, XlsxOptions.None)
 
         pgb.Minimum = 1
         pgb.Maximum = ef.Worksheets(0).Rows.Count
@@ -430,10 +430,10 @@ Public Class frmTeste
         Dim vDesc As String = ""
         Dim vGrau As String = ""
         Dim vTipo As String = ""
+        ef.LoadXlsx(txtOrigem.Text, XlsxOptions.None)
+
         'EXCLUI PLANO DE CONTAS IMPORTADO POSTERIORMENTE
         Call classMySQL.Executar("truncate " & myConsulta & ".ctb_plano_contas", True, True, 0)
-
-        ef.LoadXlsx(txtOrigem.Text, XlsxOptions.None)
 
         pgb.Minimum = 1
         pgb.Maximum = ef.Worksheets(0).Rows.Count
@@ -525,7 +525,14 @@ Public Class frmTeste
                                       ByVal nome_arq_destino As String, _
                                        ByVal apagar_arq_origem As Boolean)
         Dim arqtexto As FileStream = New FileStream(nome_arq_origem, FileMode.Open, FileAccess.Read)
-        Dim arqcompact As FileStream = New FileStream(nome_arq_destino, FileMode.Create, FileAccess.Write)
+        Dim arqcompact As FileStream = Nothing
+        Try
+            arqcompact = New FileStream(nome_arq_destino, FileMode.Create, FileAccess.Write)
+        Catch
+            arqtexto.Close()
+            Throw
+        End Try
+        Dim sucesso As Boolean = False
         Dim arqzip As GZipStream = New GZipStream(arqcompact, CompressionMode.Compress, True)
         Try
 
@@ -535,6 +542,7 @@ Public Class frmTeste
                 If bytesRead = 0 Then Exit Do 'Se o bloco não for lido corretamente o loop encerra
                 arqzip.Write(buffer, 0, bytesRead) 'Escreve o bloco lido
             Loop
+            sucesso = True
         Catch ex As Exception
             MsgBox("Erro ao compactar o arquivo! " & ex.Message, MsgBoxStyle.Critical, "Erro!")
         Finally
@@ -542,7 +550,7 @@ Public Class frmTeste
             arqzip.Close()
             arqcompact.Close()
             'Apaga o arquivo original
-            If apagar_arq_origem = True Then Kill(nome_arq_origem)
+            If apagar_arq_origem = True AndAlso sucesso Then Kill(nome_arq_origem)
         End Try
     End Sub
 
@@ -553,6 +561,7 @@ Public Class frmTeste
         Dim arqcompact As FileStream = New FileStream(nome_arq_origem, FileMode.Open, FileAccess.Read)
         Dim arqdescompact As FileStream = New FileStream(nome_arq_destino, FileMode.Create, FileAccess.Write)
         Dim arqzip As GZipStream = New GZipStream(arqcompact, CompressionMode.Decompress, True)
+        Dim sucesso As Boolean = False
         Try
 
             Dim buffer(4096) As Byte : Dim bytesRead As Integer
@@ -561,13 +570,14 @@ Public Class frmTeste
                 If bytesRead = 0 Then Exit Do 'Se o bloco não for lido corretamente o loop encerra
                 arqdescompact.Write(buffer, 0, bytesRead) 'Escreve o bloco lido
             Loop
+            sucesso = True
         Catch ex As Exception
             MsgBox("Erro ao descompactar o arquivo! " & ex.Message, MsgBoxStyle.Critical, "Erro!")
         Finally
             arqcompact.Close()
             arqdescompact.Close()
             'Apaga o arquivo original
-            If apagar_arq_origem = True Then Kill(nome_arq_origem)
+            If apagar_arq_origem = True AndAlso sucesso Then Kill(nome_arq_origem)
         End Try
     End Sub
 
