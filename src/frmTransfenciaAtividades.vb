@@ -121,6 +121,7 @@ Public Class frmTransfenciaAtividades
         If classMySQL.Consultar(strSQL, rs_aux) Then
             If rs_aux.RecordCount <= 0 Then
                 MsgBox("Não existe saldo no período " & Format(dtpMesAno.Value, "MM/yyyy") & ", processe o Balancete antes de continuar.", MsgBoxStyle.Exclamation, "Atenção")
+                rs_aux.Close()
                 Exit Sub
             End If
             rs_aux.Close()
@@ -141,6 +142,7 @@ Public Class frmTransfenciaAtividades
         lvResultado.Items.Clear()
         btProcessar.Enabled = False
         Dim dbl_Total As Double = 0
+        Dim blnSemMapeamento As Boolean = False
 
         If classMySQL.Consultar(strSQL, rs_aux) Then
             If rs_aux.RecordCount > 0 Then
@@ -187,12 +189,18 @@ Public Class frmTransfenciaAtividades
                         End If
                         rs.Close()
                     End If
+                    If lvi.SubItems.Count < 9 Then
+                        lvi.BackColor = Color.DarkRed
+                        blnSemMapeamento = True
+                    End If
 
                     rs_aux.MoveNext()
                 End While
-                ' Enabled only when the search returned at least one row.
-                btProcessar.Enabled = True
+                ' Enabled only when the search returned at least one row and every row has its
+                ' mapped accounts.
+                btProcessar.Enabled = Not blnSemMapeamento
             End If
+            rs_aux.Close()
         End If
     End Sub
 
@@ -226,7 +234,10 @@ Public Class frmTransfenciaAtividades
         Dim strSQL As String
         ' Selects by the open period's date range, while Localizar uses anomes.
         strSQL = "delete from diario where id_origem=998 and data between '" & Format(DataInicialAberto, "yyyy-MM-dd") & "' and '" & Format(DataFinalAberto, "yyyy-MM-dd") & "'"
-        classMySQL.Executar(strSQL)
+        If Not classMySQL.Executar(strSQL) Then
+            MsgBox("Não foi possível excluir os lançamentos.", MsgBoxStyle.Exclamation, "Atenção")
+            Exit Sub
+        End If
         lvResultado.Items.Clear()
         MsgBox("Lançamentos excluídos com sucesso.", MsgBoxStyle.Information, "Sucesso")
     End Sub

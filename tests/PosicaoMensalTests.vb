@@ -182,6 +182,12 @@ Public Class PosicaoMensalTests
 
         Assert.Equal("Sucesso: Lançamentos excluídos com sucesso.", Dialogos.UltimaMensagem)
         Assert.Equal("0", Valor("SELECT COUNT(*) FROM diario WHERE id_origem=998"))
+
+        ' Sem a transferência da atividade, a linha fica em vermelho e não se processa.
+        Executar("DELETE FROM ctb.transferencia_atividade WHERE id_conta=9012")
+        frm.btPesquisar.PerformClick()
+        Assert.Equal(System.Drawing.Color.DarkRed, frm.lvResultado.Items(0).BackColor)
+        Assert.False(frm.btProcessar.Enabled)
     End Sub
 
     <Fact>
