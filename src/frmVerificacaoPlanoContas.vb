@@ -94,6 +94,7 @@ Public Class frmVerificacaoPlanoContas
 
                 intGrau = objRs.Fields("grau").Value - 1
                 strSeparador = Split(objRs.Fields("conta_impressao").Value.ToString, ".")
+                If intGrau > strSeparador.Length - 1 Then intGrau = strSeparador.Length - 1
                 strCodigoContaPadrao = ""
                 For intI = intGrau - 1 To 0 Step -1
                     If Convert.ToInt16(strSeparador(intI)) > 0 Then
