@@ -360,14 +360,11 @@ Module modLocal
         If Not classMySQL.Executar("delete from saldo_diario where anomes=" & ano_mes, True, True) Then
             erro += 1
         End If
-        If Not classMySQL.Executar("optimize table saldo_diario", True, True) Then
-            erro += 1
-        End If
 
         'processando operações
-        Do While vDataIni <> vDataFim
+        Do While vDataIni <= vDataFim
             sSQL = "SELECT id_conta,conta_formatada,SUM(valor) AS valor,deb_cred, descricao_conta FROM diario_det, diario "
-            sSQL &= "WHERE diario.data BETWEEN '" & Format(vDataIni, "yyyy-MM-dd") & "' AND '" & Format(vDataFim, "yyyy-MM-dd") & "' AND diario.id=diario_det.id_diario "
+            sSQL &= "WHERE diario.data = '" & Format(vDataIni, "yyyy-MM-dd") & "' AND diario.id=diario_det.id_diario "
             sSQL &= " and id_conta>0 "
             sSQL &= "GROUP BY id_conta, deb_cred"
 
@@ -384,8 +381,8 @@ Module modLocal
                                 sSQL = "insert into saldo_diario set "
                                 sSQL &= "anomes=" & ano_mes & ","
                                 sSQL &= "id_conta=" & rs.Fields("id_conta").Value & ","
-                                sSQL &= "descricao_conta='" & rs.Fields("descricao_conta").Value & "',"
-                                sSQL &= "conta_formatada='" & rs.Fields("conta_formatada").Value & "',"
+                                sSQL &= "descricao_conta='" & EscaparSql(rs.Fields("descricao_conta").Value.ToString) & "',"
+                                sSQL &= "conta_formatada='" & EscaparSql(rs.Fields("conta_formatada").Value.ToString) & "',"
                                 sSQL &= "saldo_anterior=0,"
                                 If rs.Fields("deb_cred").Value = "D" Then
                                     sSQL &= "debito=" & classPrincipal.SetDoubleMySql(rs.Fields("valor").Value) & ","
@@ -411,6 +408,7 @@ Module modLocal
         If erro = 0 Then
             ProcessarSaldoDiario = True
             classMySQL.Executar("COMMIT", True, True)
+            classMySQL.Executar("optimize table saldo_diario", True, True)
         Else
             ProcessarSaldoDiario = False
             classMySQL.Executar("ROLLBACK", True, True)
@@ -719,7 +717,7 @@ Module modLocal
     End Sub
 
     Public Sub GravarSaldoDiario(ByVal id_conta As Double, ByVal data As Date)
-        Dim sql As String = "select id,saldo_atual from saldo_diario where id_conta=" & id_conta & " and data<='" & Format(data, "yyyy-MM-dd") & "' order by desc limit 1"
+        Dim sql As String = "select id,data,saldo_atual from saldo_diario where id_conta=" & id_conta & " and data<='" & Format(data, "yyyy-MM-dd") & "' order by data desc limit 1"
         Dim rs1 As New ADODB.Recordset
         Dim rs2 As New ADODB.Recordset
 
