@@ -44,6 +44,7 @@ Public Class ProgressBarEx
                 Throw New Exception("O valor '" & value.ToString & "' não é válido para 'Minimum'. 'Minimum' deve ser maior ou igual a 0." & vbCrLf & "Nome do parâmetro: 'Minimum'")
             Else
                 intMinimum = value
+                If intValue < intMinimum Then intValue = intMinimum
                 Me.Refresh()
             End If
         End Set
@@ -59,6 +60,7 @@ Public Class ProgressBarEx
                 Throw New Exception("O valor '" & value.ToString & "' não é válido para 'Maximum'. 'Maximum' deve ser maior ou igual a 0." & vbCrLf & "Nome do parâmetro: 'Maximum'")
             Else
                 intMaximum = value
+                If intValue > intMaximum Then intValue = intMaximum
                 Me.Refresh()
             End If
         End Set
@@ -143,22 +145,28 @@ Public Class ProgressBarEx
         Dim iClientWidth As Integer = Me.ClientSize.Width
 
         ' Pixels per unit. E.g. client width 758 with range 0..100 gives 759 / 100 = 7.59, so
-        ' Value 50 draws 379.5 px. When Maximum equals Minimum, / yields a Double infinity, not an
-        ' exception.
-        Dim fratio As Single = (iClientWidth + 1) / (Me.Maximum - Me.Minimum)
+        ' Value 50 draws 379.5 px. When Maximum equals Minimum, the ratio is taken as 0 and the bar
+        ' stays empty.
+        Dim fratio As Single = If(Me.Maximum = Me.Minimum, 0.0F, (iClientWidth + 1) / (Me.Maximum - Me.Minimum))
         Dim iProgressBarWidth As Single = fratio * (intValue - intMinimum)
 
-        e.Graphics.FillRectangle(New SolidBrush(Color.LightGray), 0, 0, iSizeWidth, iSizeHeight)
-        e.Graphics.FillRectangle(New SolidBrush(clrBgColor), 0, 0, iProgressBarWidth, iSizeHeight)
+        Using brBack As New SolidBrush(Color.LightGray), brBar As New SolidBrush(clrBgColor)
+            e.Graphics.FillRectangle(brBack, 0, 0, iSizeWidth, iSizeHeight)
+            e.Graphics.FillRectangle(brBar, 0, 0, iProgressBarWidth, iSizeHeight)
+        End Using
 
         If blnShowReflection = True Then
             ' From 13 px up, two 3 px highlight bands are drawn; below that, one band (height - 2)
             ' / 2 tall.
             If iSizeHeight >= 13 Then
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(150, 255, 255, 255)), 0, 0, iSizeWidth, 3)
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(125, 255, 255, 255)), 0, 3, iSizeWidth, 3)
+                Using brTop As New SolidBrush(Color.FromArgb(150, 255, 255, 255)), brLow As New SolidBrush(Color.FromArgb(125, 255, 255, 255))
+                    e.Graphics.FillRectangle(brTop, 0, 0, iSizeWidth, 3)
+                    e.Graphics.FillRectangle(brLow, 0, 3, iSizeWidth, 3)
+                End Using
             Else
-                e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(150, 255, 255, 255)), 0, 0, iSizeWidth, (iSizeHeight - 2.0F) / 2.0F)
+                Using brTop As New SolidBrush(Color.FromArgb(150, 255, 255, 255))
+                    e.Graphics.FillRectangle(brTop, 0, 0, iSizeWidth, (iSizeHeight - 2.0F) / 2.0F)
+                End Using
             End If
         End If
 
@@ -167,7 +175,9 @@ Public Class ProgressBarEx
             ' 50.06, shown as "50%". A full bar gives 759 / 758 and truncates to 100.
             Dim strOut As String = Math.Truncate((100 * iProgressBarWidth) / Me.ClientSize.Width).ToString & "%"
             textSize = e.Graphics.MeasureString(strOut, Font)
-            e.Graphics.DrawString(strOut, Font, New SolidBrush(clrProgressTextColor), (iSizeWidth / 2) - (textSize.Width / 2), (iSizeHeight / 2) - (textSize.Height / 2) - 1)
+            Using brText As New SolidBrush(clrProgressTextColor)
+                e.Graphics.DrawString(strOut, Font, brText, (iSizeWidth / 2) - (textSize.Width / 2), (iSizeHeight / 2) - (textSize.Height / 2) - 1)
+            End Using
         End If
 
     End Sub
