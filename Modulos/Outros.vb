@@ -1,5 +1,5 @@
 ' Módulos da biblioteca que alguns formulários importam sem usar nenhum membro
-' (frmRelBalancete.2.vb: funcoes, Relatorio_XLS, Relatorio_CSV, Arquivos; frmRelPlanoContas.vb:
+' (frmRelBalancete.Processar.vb: funcoes, Relatorio_XLS, Relatorio_CSV, Arquivos; frmRelPlanoContas.vb:
 ' modLocal). Só precisam existir.
 
 Public Module funcoes

@@ -7,8 +7,8 @@
 '     chamadores sempre passam True; omitido, também grava.
 '   - blnMostrarErro: mostra a falha ao usuário numa MsgBox. Omitido é False: as chamadas sem
 '     os parâmetros estão em laços que contam as próprias falhas e avisam uma vez no fim
-'     (frmTransfenciaAtividades, frmImportacaoContabAntigo, frmRelBalancete.3), e as chamadas
-'     (True, False) são ajustes que podem falhar sem importância (frmExportacaoSPEDContab.9:
+'     (frmTransfenciaAtividades, frmImportacaoContabAntigo, frmRelBalancete.Impressao), e as chamadas
+'     (True, False) são ajustes que podem falhar sem importância (frmExportacaoSPEDContab.Bloco9EBotoes:
 '     ADD INDEX repetido).
 
 Imports System.Data.Common

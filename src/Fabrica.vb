@@ -1,3 +1,3 @@
-'Módulo importado por frmExportacaoSPEDContab.2.vb.
+'Módulo importado por frmExportacaoSPEDContab.Procedimentos.vb.
 Module Fabrica
 End Module
