@@ -256,7 +256,7 @@ Module modLocal
                     MsgBox("Informação da empresa não encontrada. Isto poderá ocasionar problemas no sistema!", MsgBoxStyle.Exclamation, classPrincipal.pstrSistema)
                 End If
 
-                If .State = 1 Then
+                If .State = ADODB.ObjectStateEnum.adStateOpen Then
                     .Close()
                 End If
             End With
