@@ -429,7 +429,7 @@ Public Class frmBalancete
         txtContaFinal.Text = ""
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btLimparConta.Click
+    Private Sub btLimparConta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btLimparConta.Click
         txtConta.Text = ""
         txtCodigoConta.Text = ""
         txtDescricao.Text = ""

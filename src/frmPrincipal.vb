@@ -436,7 +436,7 @@ Public Class frmPrincipal
         frmMovto.Show(Me)
     End Sub
 
-    Private Sub ToolStripButton1_Click(sender As Object, e As EventArgs) Handles btLanctoPartidaSimples.Click
+    Private Sub btLanctoPartidaSimples_Click(sender As Object, e As EventArgs) Handles btLanctoPartidaSimples.Click
         Dim frmMovto As New frmLanctoSimples
         frmMovto.Show(Me)
     End Sub

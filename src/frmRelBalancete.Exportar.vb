@@ -451,7 +451,7 @@ Partial Public Class frmRelBalancete
     ''' <summary>
     ''' Clears the fields used to pick an account for the list mode.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btLimparConta.Click
+    Private Sub btLimparConta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btLimparConta.Click
         txtConta.Text = ""
         txtCodigoConta.Text = ""
         txtDescricao.Text = ""
