@@ -58,7 +58,7 @@ Public Class frmImportacaoTxtLancto
     ''' </summary>
     Private Sub Analisar()
         Dim strMsg As String, lngSequencia As Long, lngLinhaErro As Long, strSQL As String, strLinha As String, objRecordTMPDiario As New ADODB.Recordset
-        Dim dblTotalDebito As Double, dblTotalCredito As Double, arrDiario() As String, lngIDDiario As Double, lngLinha As Double, lngTotalErro As Long, lngTotalOK As Long
+        Dim dblTotalDebito As Double, dblTotalCredito As Double, arrDiario() As String, lngIDDiario As Double, lngLinha As Double, lngTotalErro As Long
         Dim ctlsAnalise() As Control = {Me.txtNomeArquivo, Me.cmbModelo}
         strMsg = Modulos.classPrincipal.TestarCampos(ctlsAnalise)
         If strMsg.Length > 0 Then

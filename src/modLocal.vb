@@ -70,7 +70,6 @@ Module modLocal
 
         Dim Sql As String = ""
         Dim vNomeArquivoTxt As String = My.Application.Info.DirectoryPath & "\update.txt"
-        Dim Cont As Integer
         Dim vLinha As String
         Dim Pegar As Boolean = False
         Dim vNumVersaoSistema As String
@@ -887,7 +886,6 @@ Module modLocal
 
         Dim Sql As String = ""
         Dim vNumArquivoTxt As String = My.Application.Info.DirectoryPath & "\update_main.txt"
-        Dim Cont As Integer
         Dim vLinha As String
         Dim Pegar As Boolean = False
         Dim vNumVersaoSistema As String
