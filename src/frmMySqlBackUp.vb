@@ -115,8 +115,7 @@ Public Class frmMySqlBackUp
 
         ' The password is given as --password=value, so an empty value does not make mysqldump
         ' prompt for a password.
-        comandoSistema = """" & My.Application.Info.DirectoryPath & "\mysqldump.exe"" " & _
-                         IIf(chkSkipExtentedInsert.Checked, "--skip-extended-insert", "") & _
+        comandoSistema = IIf(chkSkipExtentedInsert.Checked, "--skip-extended-insert", "") & _
                          " -h " & ArgumentoSeguro(classPrincipal.mySqlHostName) & " -P " & ArgumentoSeguro(classPrincipal.mySqlPort) & " -u " & _
                          ArgumentoSeguro(classPrincipal.mySqlUserName) & " --password=" & ArgumentoSeguro(classPrincipal.mySqlPassWord) & " "
 
@@ -138,7 +137,7 @@ Public Class frmMySqlBackUp
 
         ' This blocks until mysqldump exits, and the wait form stays open until then.
         Dim codigoSaida As Integer
-        Dim infoProcesso As New System.Diagnostics.ProcessStartInfo(My.Application.Info.DirectoryPath & "\mysqldump.exe", comandoSistema.Substring(comandoSistema.IndexOf(""" ") + 2))
+        Dim infoProcesso As New System.Diagnostics.ProcessStartInfo(My.Application.Info.DirectoryPath & "\mysqldump.exe", comandoSistema)
         infoProcesso.UseShellExecute = False
         infoProcesso.CreateNoWindow = True
         Using processo As System.Diagnostics.Process = System.Diagnostics.Process.Start(infoProcesso)
