@@ -309,6 +309,8 @@ Partial Public Class frmExportacaoSPEDContab
                 DatasI350 = CDate(dtpDataInicial.Text).AddMonths(3 * i)
                 DatasI350 = DatasI350.AddMonths(2)
                 DatasI350 = DatasI350.AddMonths(1).AddDays(-1)
+                ' Each quarter reads the balances of its last month.
+                anomes = Format(DatasI350, "yyyyMM")
 
                 If i = QtdeTrimestres Then 'No último trimestre ele faz a apuração do total do trimestre
                     SQL = "SELECT css.* FROM saldo_bmp css"

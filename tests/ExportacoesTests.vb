@@ -74,6 +74,17 @@ Public Class ExportacoesTests
         frm = AbrirSped("SPED")
         Assert.Equal("DIRETORA TESTE", frm.txtNomeDiretor.Text)
         Assert.Equal(#12/31/2017#, frm.dtpValidadeCRC.Value.Date)
+
+        ' Apuração trimestral: o I350 de cada trimestre lê os saldos do seu último mês (só 12/2016 tem).
+        For Each arquivo In Directory.GetFiles(pasta)
+            File.Delete(arquivo)
+        Next
+        frm.cmbApuracao.SelectedIndex = 1
+        Dialogos.Responder(pasta)
+        frm.btProcessar.PerformClick()
+        linhas = LerArquivo("SPED_*.txt")
+        Assert.Equal({"|I350|31122016|"}, Registros(linhas, "I350"))
+        Assert.Contains("|I355|6101.1.00.00.00.0.001||1500,00|C|", linhas)
     End Sub
 
     <Fact>
