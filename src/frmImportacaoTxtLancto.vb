@@ -65,6 +65,7 @@ Public Class frmImportacaoTxtLancto
             MsgBox(strMsg, MsgBoxStyle.Information, "Informação requerida.")
         Else
             lngLinhaErro = 0
+            Me.btImportar.Enabled = False
             lvConta.Items.Clear()
             lvLancto.Items.Clear()
             lbResumo.Items.Clear()

@@ -151,6 +151,12 @@ Public Class ImportacoesTests
                      Valor("SELECT GROUP_CONCAT(CONCAT_WS(' ',id_antigo,data,tipo,partida,anomes,id_origem) ORDER BY id_antigo SEPARATOR '|') FROM diario WHERE id_antigo IN (5001,5002)"))
         Assert.Equal("5001 7 1102.1.01.05.00.0.001 250.00 D|5001 20 6101.1.00.00.00.0.001 250.00 C|5002 23 6105.1.00.00.00.0.001 40.50 D|5002 7 1102.1.01.05.00.0.001 40.50 C",
                      Valor("SELECT GROUP_CONCAT(CONCAT_WS(' ',d.id_antigo,t.id_conta,t.conta_formatada,t.valor,t.deb_cred) ORDER BY t.id SEPARATOR '|') FROM diario d JOIN diario_det t ON t.id_diario=d.id WHERE d.id_antigo IN (5001,5002)"))
+
+        ' Uma análise com erros depois de uma limpa volta a desabilitar Importar.
+        Dialogos.Responder(semDePara)
+        frm.btPesqArquivo.PerformClick()
+        frm.btPesquisar.PerformClick()
+        Assert.False(frm.btImportar.Enabled)
     End Sub
 
     ' ---- ‹MANUTENÇÃO› > Importação Contab (frmImportacaoContabAntigo) ----
