@@ -480,7 +480,7 @@ Public Class frmBalancete
                 txtDescricao.Text = Trim(rec.Fields("descricao").Value.ToString)
 
                 For Each it As ListViewItem In lvConta.Items
-                    If CDbl(it.SubItems(0).Text) = CDbl(txtConta.Text) Then it.Remove()
+                    If it.SubItems(0).Text = txtCodigoConta.Text Then it.Remove()
                 Next
                 btADDConta.Focus()
             End If

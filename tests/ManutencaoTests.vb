@@ -331,6 +331,15 @@ Public Class ManutencaoTests
             frm.dtpMesAno.Value = #11/1/2016#
             Assert.Null(Imprimir(frm))
             Assert.EndsWith("Sem registros para imprimir!", Dialogos.UltimaMensagem)
+
+            ' Uma conta já na lista, achada de novo, sai dela até ser acrescentada outra vez.
+            frm.chkConta.CheckState = CheckState.Checked
+            frm.rbLista.Checked = True
+            frm.LocalizarConta(7)
+            frm.btADDConta.PerformClick()
+            Assert.Equal(1, frm.lvConta.Items.Count)
+            frm.LocalizarConta(7)
+            Assert.Equal(0, frm.lvConta.Items.Count)
         Finally
             ExecutarSql("DROP TABLE IF EXISTS bmp_r, bmp_s, bmp_f, bmp_2")
             ExecutarSql("DELETE FROM saldo WHERE anomes=201611")
