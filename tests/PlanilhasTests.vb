@@ -277,7 +277,7 @@ Public Class PlanilhasTests
         Dim saldo = Planilha("saldo.xlsx", New Object(,) {
             {"Conta", "Descrição", "Saldo Anterior", "Débito", "Crédito", "Saldo Atual"},
             {"1102.1.01.05.00.0.001", "CAIXA GERAL", 100, 50, 20.5, 129.5},
-            {"110.01.1.1.01.00.015", "FORNECEDORES ANTIGO", -100, 20, 50, -130},
+            {"110.01.1.1.01.00.015", "FORNECEDORES ANTIGO", -100, Nothing, 50, -150},
             {"999.99.9.9.99.99.999", "CONTA SEM DE-PARA", 0, 10, 0, 10},
             {"1102.1.01.05.01.1.001", "BANCO SEM SALDO", 0, 0, 0, 0}})
         Dim listaDePara = Planilha("lista_depara.xls", New Object(,) {
@@ -302,12 +302,12 @@ Public Class PlanilhasTests
             frm.btImportar.PerformClick()
             Assert.Equal(1L, CLng(Valor("select count(*) from saldo where anomes=201501 and tipo='R'")))
 
-            ' Saldo (Regulatório): contas do plano novo e do antigo; a sem De-Para vai para a lista.
+            ' Saldo (Regulatório): contas do plano novo e do antigo (débito em branco vale 0); a sem De-Para vai para a lista.
             Dialogos.Responder(saldo, listaDePara)
             frm.btImportar.PerformClick()
             Assert.Equal("CTBNET: Concluído!", Dialogos.UltimaMensagem)
             Assert.Contains(Dialogos.Mensagens, Function(m) m.StartsWith("Atenção: Erros encontrados: "))
-            Assert.Equal("7 100.00 50.00 20.50 129.50|15 -100.00 20.00 50.00 -130.00",
+            Assert.Equal("7 100.00 50.00 20.50 129.50|15 -100.00 0.00 50.00 -150.00",
                          CStr(Valor("select group_concat(concat_ws(' ', id_conta, saldo_anterior, debito, credito, saldo_atual) order by id_conta separator '|') from saldo where anomes=201501 and tipo='R'")))
             Dim lista = New ExcelFile
             lista.LoadXls(listaDePara)
