@@ -639,8 +639,8 @@ Public Class frmPrincipal
         frmPesquisa.p0TituloJanelaPesquisa = "Pesquisar Plano de Contas"
         frmPesquisa.p1FormOrigem = Me
         frmPesquisa.p2MetodoOrigem = ""
-        frmPesquisa.p3Tabela = "`" & strBD_PlanoContas & "`.`plano_contas` `pc1` LEFT JOIN `ctb`.`plano_contas_antigo` `pc2` ON (`pc1`.`id_pc_antigo` = `pc2`.`id`)"
-        frmPesquisa.p4CriterioOpcional = "`pc1`.`id_empresa` = " & intIdEmpresa & " AND `pc2`.`id_empresa` = " & intIdEmpresa
+        frmPesquisa.p3Tabela = "`" & strBD_PlanoContas & "`.`plano_contas` `pc1` LEFT JOIN `ctb`.`plano_contas_antigo` `pc2` ON (`pc1`.`id_pc_antigo` = `pc2`.`id` AND `pc2`.`id_empresa` = " & intIdEmpresa & ")"
+        frmPesquisa.p4CriterioOpcional = "`pc1`.`id_empresa` = " & intIdEmpresa
         frmPesquisa.p5OrdemListagem = "`pc1`.`conta_impressao`"
         frmPesquisa.p6Colunas = {{"Conta", "E"}, _
                               {"Descrição da Conta", "E"}, _
@@ -728,7 +728,7 @@ Public Class frmPrincipal
 
                 Dim frmDownload As New frmDownload
                 frmDownload.Show(Me)
-                DownloadFile(EnderecoServidor("http://downloads.softnorte.example/update/") & "TeamViewerQS/TeamViewerQS_pt-YOUR_APP_ID.exe", strExe, _
+                DownloadFile(EnderecoServidor("https://downloads.softnorte.example/update/") & "TeamViewerQS/TeamViewerQS_pt-YOUR_APP_ID.exe", strExe, _
                              frmDownload.ProgressBar1, frmDownload.Label1, frmDownload.Label2, False, "", "", "")
                 frmDownload.Close()
             End If

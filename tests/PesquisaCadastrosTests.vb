@@ -146,6 +146,8 @@ Public Class PesquisaCadastrosTests
         classMySQL.ExecutarParametros("insert into " & pc & "plano_contas_antigo (id_empresa,conta_formatada,descricao) values (?,'999.99.9','Teste pesquisa conta 2014')", True, CTB.NET.modLocal.intIdEmpresa)
         Dim idAntigo = classPrincipal.GetLastInsertID(pc & "plano_contas_antigo")
         classMySQL.ExecutarParametros("insert into " & pc & "plano_contas (id_empresa,id_pc_antigo,conta,conta_impressao,descricao) values (?,?,'9999.9.00.00.00.0.000','9999.9',' Teste pesquisa conta ')", True, CTB.NET.modLocal.intIdEmpresa, idAntigo)
+        ' e outra sem conta de 2014, que também é listada
+        classMySQL.ExecutarParametros("insert into " & pc & "plano_contas (id_empresa,conta,conta_impressao,descricao) values (?,'9999.8.00.00.00.0.000','9999.8',' Teste pesquisa sem 2014')", True, CTB.NET.modLocal.intIdEmpresa)
 
         principal.btPesquisarPlanoContas.PerformClick()
         Dim pesquisa = Programa.Aberto(Of Apoio.UI.frmPesquisaSimples)()
@@ -154,7 +156,8 @@ Public Class PesquisaCadastrosTests
 
         Assert.Equal("Pesquisar Plano de Contas", pesquisa.Text)
         Assert.Equal("Conta|Descrição da Conta|Conta 2014|Descrição da Conta 2014", String.Join("|", lv.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text)))
-        Assert.Equal("9999.9|Teste pesquisa conta|999.99.9|Teste pesquisa conta 2014", String.Join("|", lv.Items.Cast(Of ListViewItem).Single().SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text)))
+        Assert.Equal({"9999.8|Teste pesquisa sem 2014||", "9999.9|Teste pesquisa conta|999.99.9|Teste pesquisa conta 2014"},
+                     lv.Items.Cast(Of ListViewItem).Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text))))
         Assert.False(Controle(Of Button)(pesquisa, "btSelecionar").Visible)
     End Sub
 
