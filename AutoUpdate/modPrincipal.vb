@@ -26,7 +26,7 @@ Public Module modPrincipal
     ''' Endereço do servidor de atualizações (strPadrao, se não informado). A variável de ambiente
     ''' CTBNET_SERVIDOR o aponta para outro lugar (uma URL ou uma pasta local, terminada em "/").
     ''' </summary>
-    Public Function EnderecoServidor(Optional ByVal strPadrao As String = "http://www.updates.example/update/") As String
+    Public Function EnderecoServidor(Optional ByVal strPadrao As String = "https://www.updates.example/update/") As String
         Dim strEndereco As String = Environment.GetEnvironmentVariable("CTBNET_SERVIDOR")
         If String.IsNullOrEmpty(strEndereco) Then strEndereco = strPadrao
         If Not strEndereco.EndsWith("/") Then strEndereco &= "/"
