@@ -1232,7 +1232,7 @@ Public Class frmImportacaoContabAntigo
                     End If
                 End If
                 dblSaldoAnterior = efmOrigem.Worksheets(0).Cells("C" & i).Value
-                dblDebito = (efmOrigem.Worksheets(0).Cells("D" & i).Value.ToString)
+                dblDebito = efmOrigem.Worksheets(0).Cells("D" & i).Value
                 dblCredito = efmOrigem.Worksheets(0).Cells("E" & i).Value
                 dblSaldoAtual = efmOrigem.Worksheets(0).Cells("F" & i).Value
                 If rs.Fields("grau").Value = 7 Then

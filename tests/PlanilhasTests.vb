@@ -287,7 +287,7 @@ Public Class PlanilhasTests
             {Nothing, Nothing, Nothing, Nothing, Nothing, Nothing},
             {Nothing, Nothing, Nothing, Nothing, Nothing, Nothing},
             {"Conta", "Descrição", "Saldo Anterior", "Débito", "Crédito", "Saldo Atual"},
-            {"6105.1.00.00.00.0.002", "MATERIAL FISCAL 2", 0, 40, 0, 40},
+            {"6105.1.00.00.00.0.002", "MATERIAL FISCAL 2", 40, Nothing, 0, 40},
             {"6105.1", "MATERIAL", 0, 40, 0, 40}})
         Try
             Dim frm = Abrir(Of frmImportacaoContabAntigo)(principal.ConversãoContabwToolStripMenuItem)
