@@ -16,7 +16,7 @@ Module modLocal
     Public senha_admin As String = "<SENHA_ADMIN>"
     Public senha_nss As String = "nss" & Now.Year.ToString & "*"
     Public nomeSistema As String = "CTB.NET"
-    Public strWebServicesPath As String = AutoUpdate.EnderecoServidor("https://www.updates.example/update/") & "webservice/"
+    Public strWebServicesPath As String = AutoUpdate.EnderecoServidor() & "webservice/"
 
     '--------------- Funções da classe Config: ------------
     Public Function GetProxyStatus() As Boolean

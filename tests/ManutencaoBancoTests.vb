@@ -37,7 +37,7 @@ Public Class ManutencaoBancoTests
     ' O servidor de atualizações e dos web services, como CTBNET_SERVIDOR o aponta ao iniciar o programa.
     Private Sub Servidor(ByVal strPasta As String)
         Environment.SetEnvironmentVariable("CTBNET_SERVIDOR", New Uri(strPasta & "/").AbsoluteUri)
-        CTB.NET.modLocal.strWebServicesPath = AutoUpdate.EnderecoServidor("https://www.updates.example/update/") & "webservice/"
+        CTB.NET.modLocal.strWebServicesPath = AutoUpdate.EnderecoServidor() & "webservice/"
     End Sub
 
     Private Shared Function Valor(ByVal sql As String, ParamArray valores As Object()) As Object
